@@ -1,0 +1,477 @@
+Imports System.Threading
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub Button_eventvwr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_eventvwr.Click
+        Dim computer As String
+        computer = get_computer()
+        ' get_computer returns a single space when no PC is selected, and every action stops on
+        ' it.
+        If computer = " " Then Exit Sub
+        On Error Resume Next
+        ' eventvwr takes the target machine as a "\\name" argument.
+        Dim shelmsg As Object = "eventvwr \\" & computer
+        Dim wshshell As Object
+        wshshell = CreateObject("WScript.Shell")
+        wshshell.Run(shelmsg)
+    End Sub
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+
+        Dim computer As String
+        computer = get_computer()
+        If computer = " " Then Exit Sub
+
+        If Len(drive.Text) = 0 Then
+            MsgBox("Es wurde kein Drive gewählt.", MsgBoxStyle.Critical, "")
+            Exit Sub
+        End If
+        On Error Resume Next
+        ' Only the first character of the drive text is used. Example: computer "PC01" and drive
+        ' "C: System" give "\\PC01\C$".
+        Dim shelmsg As Object = "\\" & computer & "\" & Microsoft.VisualBasic.Left(drive.Text, 1) & "$"
+        Dim wshshell As Object
+        wshshell = CreateObject("WScript.Shell")
+        wshshell.Run(shelmsg)
+    End Sub
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim computer As String
+        computer = get_computer()
+        If computer = " " Then Exit Sub
+        On Error Resume Next
+        Dim Antwort As Object
+        If myform.RadioButton4.Checked Then
+            ' DefaultButton2 makes "No" the default, so pressing Enter does not restart the PC.
+            Antwort = MsgBox("PC '" & computer & "' wirklich durchstarten?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "")
+        Else
+            Antwort = MsgBox("PC '" & computer & "' wirklich Herunterfahren?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "")
+        End If
+
+        ' 7 is the "No" result of MsgBox.
+        If Antwort = 7 Then Exit Sub
+
+        'https://docs.microsoft.com/en-us/windows/desktop/Power/creating-a-clean-shut-down-scriptsamp
+        Dim item As Object
+        Dim collItems As Object
+        ' The RemoteShutdown privilege is named in the moniker because Reboot and Win32Shutdown on
+        ' a remote machine fail without it. The query keeps only the primary OS instance.
+        collItems = GetObject("winmgmts:{(RemoteShutdown)}//" & computer & "/root/cimv2").ExecQuery("select * from Win32_OperatingSystem where Primary=true")
+
+        ' Under On Error Resume Next, an unreachable host or a refused connection only sets Err.
+        ' collItems then stays unset, so we must stop here.
+        If Err.Number > 0 Then
+            Antwort = MsgBox("PC '" & computer & "' nicht erreichbar", MsgBoxStyle.Critical, "")
+            Exit Sub
+        End If
+        For Each item In collItems
+            If myform.RadioButton4.Checked Then
+                item.Reboot()
+            Else
+                ' Flag 1 asks for a normal shutdown; reboot uses the separate Reboot method.
+                item.Win32Shutdown(1)
+            End If
+        Next
+        ' Err is not cleared inside the loop, so an error from Reboot or Win32Shutdown on any item
+        ' leads to the failure message.
+        If Err.Number = 0 Then
+            If myform.RadioButton4.Checked Then
+                Antwort = MsgBox("PC '" & computer & "' wird neu gestartet", MsgBoxStyle.Information, "")
+            Else
+                Antwort = MsgBox("PC '" & computer & "' wird heruntergefahren", MsgBoxStyle.Information, "")
+            End If
+        Else
+            Antwort = MsgBox("Fehler beim Durchstarten von PC '" & computer & "'", MsgBoxStyle.Critical, "")
+        End If
+
+    End Sub
+    Private Sub Button6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Dim Antwort As Object
+        Dim computer As String = get_computer()
+        If computer = " " Then Exit Sub
+        ' The warning is only needed when this tool runs on 32-bit and the database records the
+        ' target as "64-Bit". If there is no stored value, nothing is shown.
+        If Not Class_h_environment.OSVersion_64bit() Then
+            ' Single quotes are doubled so the computer name stays inside the SQL string literal.
+            If class_h_db.get_string("select OSArchitecture from computer where computer= '" & Replace(computer, "'", "''") & "'") = "64-Bit" Then
+                Antwort = MsgBox("Der Computer '" & computer & "' ist vermutlich ein 64-bit System. Von einem 32-bit System aus, lassen sich nicht alle Werte ermitteln (zB Software)." + vbCrLf + vbCrLf + "Trotzdem fortfahren?", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Einlesen")
+                If Antwort = MsgBoxResult.No Then Exit Sub
+            End If
+        End If
+
+        einlesen(computer, False)
+    End Sub
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+
+        Programm_starten()
+
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        Prozesse_anzeigen()
+    End Sub
+
+    Private Sub programm_starten_text_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles programm_starten_text.TextChanged
+
+    End Sub
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+
+    End Sub
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Dim computer As String = get_computer()
+        If computer = " " Then Exit Sub
+        On Error Resume Next
+
+        On Error Resume Next
+        Dim wsh_object As Object = CreateObject("WScript.Shell")
+        wsh_object.Run("mstsc -v:" & computer & " /F -console")
+
+    End Sub
+    Private Sub Net_Navigate(ByVal sender As System.Object, ByVal ne As System.Windows.Forms.NavigateEventArgs) Handles Net.Navigate
+
+    End Sub
+    Private Sub Net_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Net.Click
+
+    End Sub
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+    Private Sub MenuItem3_Select(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        computer_datei_öffnen_01()
+    End Sub
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        hilfe_öffnen()
+    End Sub
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Programm_beenden()
+    End Sub
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        domain_einlesen_öffnen_01()
+    End Sub
+    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
+        ' The button label follows RadioButton4 in both handlers, because checking either radio
+        ' button changes the pair.
+        If myform.RadioButton4.Checked Then
+            Button3.Text = "Reboot"
+        Else
+            Button3.Text = "Shutdown"
+        End If
+    End Sub
+    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
+        If myform.RadioButton4.Checked Then
+            Button3.Text = "Reboot"
+        Else
+            Button3.Text = "Shutdown"
+        End If
+    End Sub
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+
+    End Sub
+    Private Sub db_speichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        v_db_name = "JALRANO\JALRANO_MSDE;Initial Catalog=Technik"
+        h_db.db_connect(2, "", "")
+        h_db_open()
+
+        Dim strsql As String
+        strsql = "Select * from test"
+        Dim command_vb As New OleDb.OleDbCommand(strsql, v_db)
+        Dim dr As OleDb.OleDbDataReader = command_vb.ExecuteReader
+        ' Each row of the schema table describes one column of "test".
+        Dim a_schema_table As DataTable = dr.GetSchemaTable()
+        Dim a_column As DataColumn
+        Dim a_row As DataRow
+        Dim n As Integer
+
+        MsgBox(a_schema_table.Rows.Count)
+        MsgBox(a_schema_table.Columns.Count)
+
+        For Each a_row In a_schema_table.Rows
+            For Each a_column In a_schema_table.Columns
+                If Not a_row(a_column) Is Nothing Then
+                    MsgBox(a_row(a_column))
+                End If
+            Next
+        Next
+        For n = 0 To a_schema_table.Columns.Count - 1
+            MsgBox(a_schema_table.Columns(n).ColumnName)
+        Next
+
+        For Each a_row In a_schema_table.Rows
+            If Not IsDBNull(a_row(0)) Then
+                MsgBox(a_row(0).value)
+            End If
+        Next
+    End Sub
+    Private Sub sql_computername_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles sql_computername.Validating
+        ' Validating also fires when focus moves by code. The Focused check reruns the filter only
+        ' when the user leaves the field.
+        If sql_computername.Focused Then
+            db_sql_computer_recordsource(True, False)
+        End If
+    End Sub
+    Private Sub sql_username_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles sql_username.Validating
+        If sql_username.Focused Then db_sql_computer_recordsource(True, False)
+    End Sub
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        Dim neue_datei
+        Dim OpenDialog As OpenFileDialog = New OpenFileDialog()
+        If OpenDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then neue_datei = OpenDialog.FileName
+        ' neue_datei stays unset when the dialog is cancelled. Len then gives 0, so nothing is
+        ' added.
+        If Len(neue_datei) Then
+            Files.Items.Add(neue_datei)
+        End If
+    End Sub
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        Files.Items.Clear()
+    End Sub
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
+        On Error Resume Next
+        Dim fbd As New FolderBrowserDialog()
+        fbd.ShowNewFolderButton = False
+        fbd.RootFolder = Environment.SpecialFolder.MyComputer
+        ' copy_folder changes only when the dialog is confirmed.
+        If fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then copy_folder.Text = fbd.SelectedPath
+
+    End Sub
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
+        On Error Resume Next
+        Dim fso As Object
+        Dim as_source As String
+        Dim as_ziel As String
+        Dim dateiname As String
+        Dim akt_drive As String
+        Dim k As Integer
+
+        If Files.Items.Count = 0 Then
+            MsgBox("Es wurden keine Dateien gewählt!", MsgBoxStyle.Critical, "")
+            Exit Sub
+        End If
+        Dim my_tooltip As New ToolTip()
+        If copy_folder.Text = "" Then
+            MsgBox("Es wurden kein Zielordner gewählt!", MsgBoxStyle.Critical, "")
+            Exit Sub
+        End If
+        Dim computer As String
+        computer = get_computer()
+        If computer = " " Then Exit Sub
+
+        ' A local-style path is mapped to the target's admin share. Example: "D:\Temp" on PC01
+        ' becomes "\\PC01\D$\Temp".
+        If Mid(copy_folder.Text, 2, 1) = ":" Then
+            akt_drive = "\\" & computer & "\" & Mid(copy_folder.Text, 1, 1) & "$" & Mid(copy_folder.Text, 3)
+        End If
+        fso = CreateObject("Scripting.FileSystemObject")
+        For k = 0 To Files.Items.Count - 1
+            as_source = Files.Items(k)
+            ' InStrRev gives 0 when there is no backslash, so the whole entry is used as the file
+            ' name. "C:\a\b.txt" yields "b.txt".
+            dateiname = Mid(as_source, InStrRev(as_source, "\") + 1)
+            as_ziel = akt_drive & "\" & dateiname
+            ' True overwrites files that already exist at the target.
+            fso.CopyFile(as_source, as_ziel, True)
+            ' The first failed copy ends the run. Files copied before it stay in place, and the
+            ' count message appears only when every file was copied.
+            If Err.Number > 0 Then
+                MsgBox(Err.Description)
+                Exit Sub
+            End If
+        Next
+        If Files.Items.Count = 1 Then
+            MsgBox(CStr(Files.Items.Count) & " Datei wurde kopiert")
+        Else
+            MsgBox(CStr(Files.Items.Count) & " Dateien wurden kopiert")
+        End If
+
+    End Sub
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
+        On Error Resume Next
+        Dim dt As DataTable
+        ' The grid's DataSource is expected to be a DataTable here.
+        dt = myform.Net.DataSource
+        MsgBox(dt.Columns.Count)
+        MsgBox(dt.Rows.Count)
+
+        Net.CaptionBackColor = Color.DarkBlue
+        Dim ts As New DataGridTableStyle()
+        ' A DataGridTableStyle applies only when MappingName equals the bound table's name, which
+        ' DataTable.ToString normally returns.
+        ts.MappingName = dt.ToString()
+
+        myform.Net.TableStyles.Clear()
+        myform.Net.TableStyles.Add(ts)
+
+        myform.Net.TableStyles.Item(0).GridColumnStyles.Item(2).NullText = "jalrano"
+
+
+        myform.Net.TableStyles(0).GridColumnStyles(0).Width = 200
+        myform.Net.TableStyles(0).GridLineColor = Color.LightBlue
+        myform.Net.TableStyles(0).AlternatingBackColor = Color.LightGray
+
+
+    End Sub
+    Private Sub sql_username_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles sql_username.KeyPress
+
+    End Sub
+    Private Sub sql_username_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sql_username.KeyUp
+
+        ' Enter moves focus onward, which raises Validating and reruns the filter.
+        If e.KeyCode = Keys.Enter Then
+            SendKeys.Send("{TAB}")
+        End If
+
+    End Sub
+    Private Sub sql_computername_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sql_computername.KeyUp
+        If e.KeyCode = Keys.Enter Then
+            SendKeys.Send("{TAB}")
+
+        End If
+
+    End Sub
+    Private Sub computer_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    End Sub
+    Private Sub computer_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub computer_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        vcombo_autofill = False
+
+    End Sub
+    Private Sub Bemerkung_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bemerkung.Leave
+
+        Dim antwort
+        Dim mysql As String = ""
+        Dim strbemerkung As String
+        Dim computer As String
+        computer = get_computer()
+        If computer = " " Then Exit Sub
+        antwort = MsgBox("Soll die Bemerkung gespeichert werden?", vbYesNo + vbQuestion, "")
+        ' 7 is "No"; the comment is then not saved.
+        If antwort = 7 Then Exit Sub
+
+        strbemerkung = Bemerkung.Text
+
+        Try
+            ' An empty box stores NULL rather than an empty string.
+            If Len(Bemerkung.Text) = 0 Then
+                h_db_execute_sql(mysql, "Update computer set Bemerkung = null where computer = '" & Replace(computer, "'", "''") & "'", False)
+                strbemerkung = ""
+            Else
+                'für T-SQL insert " mit ' ersetzen (nicht optimal)
+                strbemerkung = Replace(strbemerkung, "'", Chr(34))
+                h_db_execute_sql(mysql, "Update computer set Bemerkung = '" & strbemerkung & "' where computer = '" & Replace(computer, "'", "''") & "'", False)
+            End If
+            ' The box is refreshed with the stored text, so it shows the replaced quotes. Example:
+            ' it's becomes it"s.
+            Bemerkung.Text = strbemerkung
+
+            ' h_db_execute_sql reports failures through mysql, so an empty string means success.
+            If mysql <> "" Then
+                MsgBox("Fehler beim Speichern der Bemerkung! (" & mysql & ")", MsgBoxStyle.Critical, "")
+                Exit Sub
+            End If
+
+            ' The saved value is copied into the cached dt_computer so the list shows it without a
+            ' reload. The copy happens only when exactly one row matches.
+            Dim dataview_computer As New DataView()
+            dataview_computer.Table = dt_computer
+            dataview_computer.RowFilter = "computer = '" & computer & "'"
+
+            If dataview_computer.Count = 1 Then dataview_computer.Item(0).Item("Bemerkung") = strbemerkung
+            ' AcceptChanges marks the edited row as unchanged, so it is not treated as a pending
+            ' change.
+            dt_computer.AcceptChanges()
+        Catch ex As Exception
+
+        End Try
+
+
+    End Sub
+    Private Sub computer_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' Only the Return key starts the lookup; every other key is ignored.
+        If e.KeyCode <> Keys.Return Then Exit Sub
+        vcombo_autofill = False
+        If v_db_name <> "" Then
+
+            db_computer_anzeigen(computer.Text)
+            ' DoEvents lets the wait cursor paint before the blocking ping.
+            Cursor = Cursors.WaitCursor
+            Application.DoEvents()
+
+            If Not ping(computer.Text) Then
+                ' The cursor is reset before the message box, so the dialog does not show the wait
+                ' cursor.
+                Cursor = Cursors.Default
+                Application.DoEvents()
+                MsgBox("Computer '" & computer.Text & "' ist zur Zeit nicht erreichbar!", MsgBoxStyle.Information, " ")
+                ' False marks the PC as unreachable; True on success below.
+                einlesen_zurücksetzen(False)
+                Exit Sub
+            End If
+            Cursor = Cursors.Default
+            Application.DoEvents()
+            einlesen_zurücksetzen(True)
+        End If
+
+    End Sub
+    Private Sub sql_alle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sql_alle.Click
+
+        filter_löschen(True)
+
+    End Sub
+    Private Sub db_suchen_text_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles db_suchen_text.Click
+
+    End Sub
+    Private Sub computer_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub computer_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        vcombo_autofill = False
+    End Sub
+    Private Sub computer_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles computer.SelectedIndexChanged
+        'Gesuchte Computer anzeigen
+        Try
+            Dim computername As String
+            Try
+                'direkt clicken in scrollbar löst auch index change aus!!!!
+                If Not computer.Focused Then Exit Sub
+                ' Nothing is loaded when the selection was just cleared.
+                If computer.SelectedItems.Count = 0 Then Exit Sub
+            Catch ex As Exception
+            End Try
+
+            computername = get_computer()
+
+            If computer.Focused Then
+                Cursor = Cursors.WaitCursor
+                Application.DoEvents()
+                db_computer_anzeigen(computername)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    Private Sub computer_Leave1(ByVal sender As Object, ByVal e As System.EventArgs) Handles computer.Leave
+
+    End Sub
+    Private Sub computer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles computer.Click
+    End Sub
+    Private Sub Timer_laden_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_laden.Tick
+        ' Twenty ticks of 0.05 take the form from 0 to fully opaque. Form.Opacity clamps values
+        ' above 1, so the equality test is eventually met.
+        Me.Opacity = Me.Opacity + 0.05
+        If Me.Opacity = 1 Then Timer_laden.Enabled = False
+    End Sub
+    Private Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub MenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        computer_neu_öffnen()
+    End Sub
+    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Domain_user_einlesen_öffnen()
+    End Sub
+    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub Reg_anzeigen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Reg_anzeigen.Click
+        registry_anzeigen()
+    End Sub
+End Class
