@@ -8,7 +8,6 @@ Partial Module Allgemein
     ''' </summary>
     Private f_sw_deinstall As SW_deinstall
     Public dt_computer As DataTable
-    Public dt_computer_profiles As DataTable
     Public dv_computer_profiles As DataView
 
     Public Sub picture_username_Click()

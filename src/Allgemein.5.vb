@@ -1,21 +1,7 @@
 Partial Module Allgemein
 
 
-    Public dt_computer_autostart As DataTable
     Public dt_computer_drives As DataTable
-    Public dt_computer_drucker As DataTable
-    Public dt_computer_laufwerke As DataTable
-    Public dt_computer_netz As DataTable
-    Public dt_computer_patches As DataTable
-    Public dt_computer_services As DataTable
-    Public dt_computer_shares As DataTable
-    Public dt_computer_sw As DataTable
-    Public dt_computer_user As DataTable
-    Public dt_computer_disks As DataTable
-    Public dt_computer_partitions As DataTable
-    Public dt_computer_pnp As DataTable
-    Public dt_computer_outlook As DataTable
-    Public dt_computer_RD_Users As DataTable
 
     Public dv_computer_admins As DataView
     Public dv_computer_autostart As DataView
@@ -301,7 +287,7 @@ Partial Module Allgemein
         Catch
         End Try
     End Sub
-    Public Sub status_anzeigen(xopacity As Integer, xtext1 As String, xtext2 As String, Optional xfehler As String = "", Optional xabbrechen As Boolean = False)
+    Public Sub status_anzeigen(xopacity As Integer, xtext1 As String, Optional xtext2 As String = "", Optional xfehler As String = "", Optional xabbrechen As Boolean = False)
         ' If making the window visible fails, it is shown first and then made visible again.
         Try
             f_status.Visible = True
@@ -328,7 +314,7 @@ Partial Module Allgemein
 
         Application.DoEvents()
     End Sub
-    Public Sub status_ausblenden(xlangsam As Boolean)
+    Public Sub status_ausblenden(Optional xlangsam As Boolean = True)
         Try
             ' When xlangsam is True, the fade-out is left to the Ausblenden_start timer. Otherwise
             ' the window is hidden and made fully transparent at once.

@@ -173,6 +173,11 @@ Partial Module Allgemein
 		' Visual styles must be enabled before the first form is created.
 		Application.EnableVisualStyles()
 		Application.DoEvents()
+		myform = New Form1
+		f_status = New status
+		myformP = New prozesse
+		myformU = New Uhrzeit
+		myFormf = New Filter
 		start_01()
 	End Sub
 

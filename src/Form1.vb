@@ -5,6 +5,8 @@ Partial Public Class Form1
 
     'Wird vom Windows Form-Designer benötigt.
 
+    Private vcombo_autofill As Boolean
+
     ''' <summary>
     ''' Works on the list of myform, not necessarily this instance. FindItemWithText matches the
     ''' first item whose text starts with xpc, so a prefix selects that first match. With no match

@@ -15,7 +15,7 @@ Public Class Uhrzeit
         If MsgBox("Soll die Uhrzeit wirklich geändert werden?", vbYesNo + vbQuestion + vbDefaultButton2, cstrTitle) = vbNo Then
             Exit Sub
         End If
-        s = computer
+        s = get_computer()
         If s = " " Then
             Exit Sub
         End If

@@ -92,7 +92,7 @@ Module h_db
     ''' <param name="xsql">SQL-Anweisung zur Erzeugung des DataTable</param>
     ''' <param name="xopen">Wenn false, wird die Verbindung zur Datenbank geschlossen</param>
     ''' <param name="errdescription">Wenn das Öffnen nicht funktioniert, wird hier die Fehlerbeschreibung gespeichert</param>
-    Public Function h_db_dt(ByRef errdescription As String, ByVal xsql As String, ByVal xopen As Boolean) As DataTable
+    Public Function h_db_dt(ByRef errdescription As String, ByVal xsql As String, Optional ByVal xopen As Boolean = False) As DataTable
         '----------------------
         Try
             '----------------------
@@ -202,7 +202,7 @@ Module h_db
         '--------------------------
     End Function
 
-    Public Function h_sql_datum(ByVal xdate As DateTime, ByVal xtyp As Byte, ByVal xnull_uhr As Boolean) As String
+    Public Function h_sql_datum(ByVal xdate As DateTime, ByVal xtyp As Byte, Optional ByVal xnull_uhr As Boolean = False) As String
         '--------------------------
         Select Case xtyp
             Case 1 'USA
@@ -251,7 +251,7 @@ Module h_db
     End Function
 
 
-    Public Function h_db_execute_sql(ByRef errdescription As String, ByVal xsql As String, ByVal xopen As Boolean) As Integer
+    Public Function h_db_execute_sql(ByRef errdescription As String, ByVal xsql As String, Optional ByVal xopen As Boolean = False) As Integer
         '---------------------
         'Führt einen SQL-Befehl aus
         'Das Ergebnis wird als integer zurückgegeben
