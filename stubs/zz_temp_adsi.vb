@@ -1,8 +1,3 @@
-Module Wmi
-    Function Moniker(p As String) As Object
-        Throw New NotImplementedException
-    End Function
-End Module
 Module Adsi
     Function Moniker(p As String) As Object
         Throw New NotImplementedException

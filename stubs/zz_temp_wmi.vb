@@ -1,0 +1,5 @@
+Module Wmi
+    Function Moniker(p As String) As Object
+        Throw New NotImplementedException
+    End Function
+End Module
