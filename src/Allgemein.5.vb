@@ -385,7 +385,7 @@ Partial Module Allgemein
         Err.Number = 0
         If Trim(xuser) = "" Then
             ' Without a user name, the moniker connects with the caller's own credentials.
-            WMIService = GetObject("winmgmts:\\" & xpc)
+            WMIService = GetObject("winmgmts:\\" & xpc & "\" & strNamespace)
         Else
             Dim locator = CreateObject("WbemScripting.SWbemLocator")
             WMIService = locator.ConnectServer(xpc, strNamespace, xuser, xpwd)

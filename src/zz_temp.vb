@@ -1,8 +1,4 @@
 Partial Module Allgemein
-    Public Sub einlesen(ByVal xpc As String, ByVal xsilent As Boolean)
-    End Sub
-    Public Sub einlesen_alle_start(ByVal xsilent As Boolean, ByVal xdomain As Boolean)
-    End Sub
     Public Sub AD_computer_set(ByVal xcomputer As String, ByVal xtabelle As String)
     End Sub
     Public Sub AD_user_set(ByVal xuser As String, ByVal xdomain As String)
