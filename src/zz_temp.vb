@@ -3,14 +3,6 @@ Partial Module Allgemein
     End Sub
     Public Sub einlesen_alle_start(ByVal xsilent As Boolean, ByVal xdomain As Boolean)
     End Sub
-    Public Sub AD_computer_set(ByVal xcomputer As String, ByVal xtabelle As String)
-    End Sub
-    Public Sub AD_user_set(ByVal xuser As String, ByVal xdomain As String)
-    End Sub
-    Public Function AD_User_ldap_string_get(ByVal xuser As String) As String
-    End Function
-    Public Function AD_domain_from_ldap_string(ByVal xldap As String) As String
-    End Function
     Public Sub registry_anzeigen()
     End Sub
     Public Sub Programm_starten()
