@@ -4,7 +4,7 @@
 ' translated: "delete * from", #MM/dd/yyyy hh:mm:ss# and 'dd-MM-yyyy hh:mm:ss' date literals (stored as
 ' 'yyyy-MM-dd HH:mm:ss' so that they compare and sort as dates), "SET table.column =", "ALTER TABLE ..
 ' ALTER COLUMN" (SQLite columns have no fixed type, so only the column's existence is checked), "INT IDENTITY",
-' Jet's True = -1 / False = 0, and the Jet functions First, Left and Mid.
+' Jet's True = -1 / False = 0 (also for parameters), and the Jet functions First, Left and Mid.
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -97,6 +97,7 @@ Namespace Global.System.Data.OleDb
             Dim c As SqliteCommand = Connection.sqlite.CreateCommand()
             c.CommandText = Jet.Sql(CommandText)
             For Each w As Object In Parameters.werte
+                If TypeOf w Is Boolean Then w = If(CBool(w), -1, 0)
                 c.Parameters.Add(New SqliteParameter With {.Value = w})
             Next
             Return c
