@@ -241,11 +241,11 @@ Partial Module Allgemein
                         ' in the Deleted state.
                         dt_computer_profiles.AcceptChanges()
 
-                        ' The shared view is rebound to show only this computer, sorted by xsid.
+                        ' The shared view is rebound to show only this computer, sorted by SID.
                         With dv_computer_profiles
                             .Table = dt_computer_profiles
                             .RowFilter = "Computer = '" & wcomputer & "'"
-                            .Sort = "xsid"
+                            .Sort = "sid"
                         End With
                         myform.Profiles.DataSource = dv_computer_profiles
                         frm_start_profiles_tablestyle()

@@ -83,7 +83,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub Button6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+    Private Sub Button6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click, WerteEinlesenToolStripMenuItem.Click
         Dim Antwort As Object
         Dim computer As String = get_computer()
         If computer = " " Then Exit Sub
@@ -139,13 +139,13 @@ Partial Public Class Form1
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         computer_datei_öffnen_01()
     End Sub
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoToolStripMenuItem1.Click
         hilfe_öffnen()
     End Sub
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeendenToolStripMenuItem.Click
         Programm_beenden()
     End Sub
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComputerVonDomainHinzufügenAbgleichenToolStripMenuItem.Click, ComputerAusDomainToolStripMenuItem.Click
         domain_einlesen_öffnen_01()
     End Sub
     Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
@@ -461,17 +461,239 @@ Partial Public Class Form1
         Me.Opacity = Me.Opacity + 0.05
         If Me.Opacity = 1 Then Timer_laden.Enabled = False
     End Sub
-    Private Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button8.Click
+        filter_öffnen()
     End Sub
-    Private Sub MenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComputerHinzufügenToolStripMenuItem.Click
         computer_neu_öffnen()
     End Sub
-    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ADUserComputerGruppenToolStripMenuItem.Click
         Domain_user_einlesen_öffnen()
     End Sub
-    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        registry_schreiben()
     End Sub
     Private Sub Reg_anzeigen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Reg_anzeigen.Click
         registry_anzeigen()
+    End Sub
+    Private Sub WerteEinelsenselektierteComputerToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WerteEinelsenselektierteComputerToolStripMenuItem.Click
+        einlesen_alle_öffnen()
+    End Sub
+    Private Sub MenuItem15_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem15.Click
+        service_state("status_anzeigen")
+    End Sub
+    Private Sub MenuItem13_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
+        service_state("starten")
+    End Sub
+    Private Sub MenuItem14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
+        service_state("stoppen")
+    End Sub
+    Private Sub UhrzeitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UhrzeitToolStripMenuItem.Click
+        uhrzeit_anzeigen()
+    End Sub
+    Private Sub AngemeldeteBenutzerToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AngemeldeteBenutzerToolStripMenuItem.Click
+        picture_username_Click()
+    End Sub
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+        Profile_delete()
+    End Sub
+    Private Sub MenuItem12_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
+        software_deinstallieren()
+    End Sub
+    Private Sub ErmittelteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ErmittelteToolStripMenuItem.Click
+        Username_rücksetzen()
+    End Sub
+    Private Sub sw_install_cbo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles sw_install_cbo.SelectedIndexChanged
+        ' Die Vorgabe (Tabelle sw_install) wird als Befehl übernommen.
+        If sw_install_cbo.Focused AndAlso sw_install_cbo.SelectedIndex >= 0 Then
+            programm_starten_text.Text = Trim(dt_sw_install.Rows(sw_install_cbo.SelectedIndex)("Command") & "")
+        End If
+    End Sub
+    Private Sub msi_btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles msi_btn.Click
+        Dim computer As String = get_computer()
+        If computer = " " Then Exit Sub
+        If Len(Trim(msi_text.Text)) = 0 Then
+            MsgBox("Es wurde keine .msi-Datei eingegeben.", MsgBoxStyle.Critical, "MSI Install")
+            Exit Sub
+        End If
+        prozess_starten(computer, "msiexec.exe /i """ & Trim(msi_text.Text) & """ " & Trim(msi_options_text.Text), True)
+    End Sub
+    Private Sub Button19_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button19.Click
+        Dim OpenDialog As New OpenFileDialog()
+        If OpenDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            CI_Source.Text = OpenDialog.FileName
+            ' Ziel auf dem Computer: C:\Windows\Temp
+            CI_programm.Text = "C:\Windows\Temp\" & IO.Path.GetFileName(OpenDialog.FileName)
+        End If
+    End Sub
+    Private Sub Button18_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button18.Click
+        Dim computer As String = get_computer()
+        If computer = " " Then Exit Sub
+        If Len(Trim(CI_Source.Text)) = 0 Then
+            MsgBox("Es wurde keine Datei gewählt!", MsgBoxStyle.Critical, "Copy & Install")
+            Exit Sub
+        End If
+        If Len(Trim(CI_programm.Text)) = 0 Then
+            MsgBox("Es wurde kein Programm eingegeben!", MsgBoxStyle.Critical, "Copy & Install")
+            Exit Sub
+        End If
+        Try
+            Dim fso As Object = CreateObject("Scripting.FileSystemObject")
+            fso.CopyFile(CI_Source.Text, "\\" & computer & "\C$\Windows\Temp\" & IO.Path.GetFileName(CI_Source.Text), True)
+        Catch ex As Exception
+            MsgBox("Die Datei konnte nicht kopiert werden (" & ex.Message & ").", MsgBoxStyle.Critical, "Copy & Install")
+            Exit Sub
+        End Try
+        prozess_starten(computer, Trim(CI_programm.Text), CI_hidden.Checked)
+    End Sub
+    Private Sub reg_Liste_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles reg_Liste.DoubleClick
+        registry_eintrag(reg_Liste.Text)
+    End Sub
+    Private Sub reg_Liste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles reg_Liste.Click
+        ' Ein Klick übernimmt einen Wert, ein Schlüssel wird mit Doppelklick geöffnet.
+        If Not reg_Liste.Text.StartsWith("\") Then registry_eintrag(reg_Liste.Text)
+    End Sub
+    Private Sub reg_pfad_back_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles reg_pfad_back.Click
+        registry_zurück()
+    End Sub
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        If ComboBox1.Focused Then registry_vorgabe(ComboBox1.Text)
+    End Sub
+    Private Sub Reg_pfad_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Reg_pfad.KeyUp
+        If e.KeyCode = Keys.Enter Then registry_anzeigen()
+    End Sub
+    Private Sub Reg_Key_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Reg_Key.TextChanged
+        ' Ein Wert dieses Namens in der Liste wird gewählt und sein Inhalt übernommen.
+        If Not Reg_Key.Focused Then Exit Sub
+        For Each eintrag As Object In reg_Liste.Items
+            If CStr(eintrag).StartsWith(Reg_Key.Text & " = ") Then
+                reg_Liste.SelectedItem = eintrag
+                Reg_Wert.Text = Mid(CStr(eintrag), Len(Reg_Key.Text) + 4)
+            End If
+        Next
+    End Sub
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged
+        ' Nur eine Änderung durch den Benutzer wird für den Computer gespeichert.
+        If RadioButton1.Focused Or RadioButton2.Focused Then db_computer_user_pwd_setzen()
+    End Sub
+    Private Sub user_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles user.TextChanged, pwd.TextChanged
+        If (user.Focused Or pwd.Focused) And Len(user.Text) > 0 Then RadioButton2.Checked = True
+    End Sub
+    Private Sub user_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles user.Validating, pwd.Validating
+        If user.Focused Or pwd.Focused Then db_computer_user_pwd_setzen()
+    End Sub
+    Private Sub DomainEinlesenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DomainEinlesenToolStripMenuItem.Click
+        Dim domain As String = v_domain
+        If domain = "" Then domain = class_h_db.get_string("select WindowsDomain from einstellungen")
+        If domain = "" Then
+            MsgBox("Es ist keine Domain definiert.", MsgBoxStyle.Critical, "Domain einlesen")
+            Exit Sub
+        End If
+        einlesen_domain(domain, False)
+        status_ausblenden(True)
+    End Sub
+    Private Sub Button15_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button15.Click
+        ad_info_anzeigen()
+    End Sub
+    Private Sub admin_add_btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles admin_add_btn.Click
+        Dim x As New class_Group
+        x.group_add("administratoren", "Administrator hinzufügen")
+    End Sub
+    Private Sub Button16_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button16.Click
+        Dim x As New class_Group
+        x.group_delete("administratoren", "Administrator entfernen")
+    End Sub
+    Private Sub RD_User_add_btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RD_User_add_btn.Click
+        Dim x As New class_Group
+        x.group_add("remotedesktopbenutzer", "Remotedesktopbenutzer hinzufügen")
+    End Sub
+    Private Sub RD_User_delete_btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RD_User_delete_btn.Click
+        Dim x As New class_Group
+        x.group_delete("remotedesktopbenutzer", "Remotedesktopbenutzer entfernen")
+    End Sub
+    Private Sub EinstellungenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EinstellungenToolStripMenuItem.Click
+        einstellungen_öffnen()
+    End Sub
+    Private Sub SelektierteComputerLöschenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelektierteComputerLöschenToolStripMenuItem.Click
+        computer_selektiert_löschen()
+    End Sub
+    Private Sub MenuItem17_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem17.Click
+        computer_löschen("", False)
+    End Sub
+    Private Sub LastDetectedToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LastDetectedToolStripMenuItem.Click
+        detected_öffnen()
+    End Sub
+    Private Sub Button14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button14.Click
+        ' Computerliste (Name, Betriebsystem) in die Zwischenablage
+        Dim zeile As String = ""
+        For Each vitem As ListViewItem In computer.Items
+            zeile = zeile & vitem.Text & vbTab & vitem.SubItems(1).Text & vbCrLf
+        Next
+        Clipboard.SetDataObject(zeile)
+    End Sub
+    Private Sub Button17_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button17.Click
+        ' Werte des angezeigten Computers in die Zwischenablage
+        Dim computername As String = get_computer()
+        If computername = " " Then Exit Sub
+        Dim zeile As String = "Computer" & vbTab & computername & vbCrLf
+        For i As Integer = 1 To v_anz_info_controls
+            zeile = zeile & h_info_feld(i, 1) & vbTab & GetControlFromName("info_" & i).Text & vbCrLf
+        Next
+        Dim office() As String = {"Word", "Excel", "Access", "Outlook"}
+        For i As Integer = 1 To 4
+            zeile = zeile & office(i - 1) & vbTab & GetControlFromName("Office_" & i).Text & vbCrLf
+        Next
+        zeile = zeile & "Bemerkung" & vbTab & Bemerkung.Text & vbCrLf
+        Clipboard.SetDataObject(zeile)
+    End Sub
+    Private Sub psexec_cbo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles psexec_cbo.SelectedIndexChanged
+        If psexec_cbo.Focused AndAlso psexec_cbo.SelectedIndex >= 0 Then
+            psexec_tbx.Text = Trim(dt_psexec.Rows(psexec_cbo.SelectedIndex)("Command") & "")
+        End If
+    End Sub
+    Private Sub psexec_btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles psexec_btn.Click
+        Dim befehl As String = psexec_befehl()
+        If befehl = "" Then Exit Sub
+        On Error Resume Next
+        Dim wsh_object As Object = CreateObject("WScript.Shell")
+        wsh_object.Run(befehl)
+    End Sub
+    Private Sub psexec_clipboard_btn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles psexec_clipboard_btn.Click
+        Dim befehl As String = psexec_befehl()
+        If befehl <> "" Then Clipboard.SetDataObject(befehl)
+    End Sub
+    ''' <summary>
+    ''' PsExec-Aufruf für den gewählten Computer; "cmd (System)" öffnet eine Eingabeaufforderung als System.
+    ''' </summary>
+    Private Function psexec_befehl() As String
+        Dim computer As String = get_computer()
+        If computer = " " Then Return ""
+        If Len(Trim(psexec_tbx.Text)) = 0 Then
+            MsgBox("Es wurde kein Befehl eingegeben.", MsgBoxStyle.Critical, "PsExec")
+            Return ""
+        End If
+        If Trim(psexec_tbx.Text) = "cmd (System)" Then Return "psexec \\" & computer & " -s cmd"
+        Return "psexec \\" & computer & " cmd /k " & Trim(psexec_tbx.Text)
+    End Function
+    Private Sub sql_ipadress_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles sql_ipadress.Validating, sql_text.Validating
+        If sql_ipadress.Focused Or sql_text.Focused Then db_sql_computer_recordsource(True, False)
+    End Sub
+    Private Sub sql_ipadress_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sql_ipadress.KeyUp, sql_text.KeyUp
+        If e.KeyCode = Keys.Enter Then SendKeys.Send("{TAB}")
+    End Sub
+    Private Sub sql_erreicht_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles sql_erreicht.CheckedChanged, sql_erreicht_nein.CheckedChanged, sql_erreicht_egal.CheckedChanged, AD_AccountEnabled.CheckedChanged
+        ' Beim Wechsel der Schaltfläche melden sich beide; gefiltert wird einmal, für die gewählte.
+        If sender.Focused And (sender.Checked Or sender Is AD_AccountEnabled) Then db_sql_computer_recordsource(True, False)
+    End Sub
+    Private Sub sql_erreicht_datum_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles sql_erreicht_datum.ValueChanged
+        If sql_erreicht_datum.Focused And Not sql_erreicht_egal.Checked Then db_sql_computer_recordsource(True, False)
+    End Sub
+    Private Sub sql_username_text_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles sql_username_text.Click
+        db_sql_computer_recordsource(True, False)
+    End Sub
+    Private Sub AD_Accountdisabled_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AD_Accountdisabled.CheckedChanged
+        ' Zeigt den Wert aus dem Active Directory: eine Änderung durch den Benutzer wird zurückgenommen.
+        If Not AD_Accountdisabled.Focused Or dv_computer.Count = 0 Then Exit Sub
+        AD_Accountdisabled.Checked = Not IsDBNull(dv_computer(0)("AD_AccountDisabled")) AndAlso dv_computer(0)("AD_AccountDisabled")
     End Sub
 End Class

@@ -20,7 +20,7 @@ Public Class group_delete
             Case Else
                 MsgBox("Die Gruppe konnte nicht ermitellt werden (interner Fehler)", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "User entfernen")
                 Try
-                    f_group_add.Close()
+                    f_group_delete.Close()
                 Catch ex As Exception
 
                 End Try

@@ -104,4 +104,38 @@ Public Module h_remoteinfo
         Next
     End Sub
 
+    ''' <summary>
+    ''' Zeigt den Filter (myFormf); die Auswahllisten kommen aus den eingelesenen Werten.
+    ''' </summary>
+    Public Sub filter_öffnen()
+        filter_combo_füllen(myFormf.sw_installiert_beschreibung, dt_computer_sw, "Beschreibung")
+        filter_combo_füllen(myFormf.sw_nicht_installiert_beschreibung, dt_computer_sw, "Beschreibung")
+        filter_combo_füllen(myFormf.betriebsystem, dt_computer, "Betriebsystem")
+        filter_combo_füllen(myFormf.Modell, dt_computer, "Modell")
+        filter_combo_füllen(myFormf.AD_OU, dt_computer, "AD_OU")
+        myFormf.Show()
+        myFormf.BringToFront()
+    End Sub
+
+    Private Sub filter_combo_füllen(ByVal xcombo As ComboBox, ByVal dt As DataTable, ByVal xspalte As String)
+        Dim xtext As String = xcombo.Text
+        xcombo.Items.Clear()
+        Dim dv As New DataView(dt, xspalte & " IS NOT NULL", xspalte, DataViewRowState.CurrentRows)
+        For Each r As DataRow In dv.ToTable(True, xspalte).Rows
+            If Trim(r(0)) <> "" Then xcombo.Items.Add(r(0))
+        Next
+        xcombo.Text = xtext
+    End Sub
+
+    ''' <summary>
+    ''' Last detected: zeigt die seit dem gewählten Datum erstmals erkannten Einträge (f_d).
+    ''' </summary>
+    Public Sub detected_öffnen()
+        If f_d Is Nothing OrElse f_d.IsDisposed Then f_d = New Detected
+        f_d.DataGridView1.DataSource = dt_Detected
+        Detected_dt_fill(f_d.DateTimePicker1.Value.Date)
+        f_d.Show()
+        f_d.BringToFront()
+    End Sub
+
 End Module

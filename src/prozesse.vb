@@ -32,7 +32,7 @@ Public Class prozesse
     ' Column 0 must hold the process ID and column 2 the name.
     id = prozessliste.Item(rc.RowNumber, 0)
     prozessname = prozessliste.Item(rc.RowNumber, 2)
-    hco = myform.computer.Text
+    hco = get_computer()
     Dim meld As Object
     'Sicherheitsabfrage
     meld = MsgBox("Prozess '" & prozessname & "' (ID: " & id & ") auf Computer '" & hco & "' beenden?", vbQuestion Or vbYesNo Or vbDefaultButton2, "Prozess beenden")
