@@ -1,0 +1,65 @@
+''' <summary>
+''' Start, Aktualisierung der Datenbank, Einlesen eines Computers.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub Aktualisierung_bringt_Datenbank_von_Version_1_auf_44()
+        Ausführen(Sub()
+                      Datenbank_neu(False)
+                      Assert.Equal(1.0, h_get_db_wert_double("select version from einstellungen"))
+                      Update.update_prüfen()
+                      Assert.Equal(44L, Wert("select version from einstellungen"))
+                      Assert.Equal(10L, Wert("select count(*) from psexec"))
+                      Assert.Equal(0L, Wert("select count(*) from pragma_table_info('domain_user') where name = 'accountlockout'"))
+                      Assert.Equal(1L, Wert("select count(*) from pragma_table_info('computer') where name = 'Speculative_execution_HyperV'"))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Start_listet_die_Computer_der_Datenbank()
+        Dim liste As New List(Of String)
+        Im_Programm(Sub()
+                        For Each i As ListViewItem In myform.computer.Items
+                            liste.Add(i.Text & "/" & i.SubItems(1).Text)
+                        Next
+                        Assert.Equal("2", myform.computer_anzahl.Text)
+                        Assert.Equal(44.0, h_get_db_wert_double("select version from einstellungen"))
+                    End Sub,
+                    Sub()
+                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC02', 'Windows 7', 0)")
+                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC01', 'Windows 10', 0)")
+                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC03', 'Windows 10', -1)")
+                    End Sub)
+        Assert.Equal({"PC01/Windows 10", "PC02/Windows 7"}, liste)
+    End Sub
+
+    <Fact>
+    Public Sub Einlesen_schreibt_die_Werte_des_Computers_in_die_Datenbank()
+        Im_Programm(Sub()
+                        ' Computer hinzufügen, wählen und "Werte jetzt einlesen"
+                        myform.ComputerHinzufügenToolStripMenuItem.PerformClick()
+                        Dim f As computer1_neu = Application.OpenForms.OfType(Of computer1_neu).First
+                        f.computer1.Text = "PC01"
+                        f.Button1.PerformClick()
+                        Assert.Equal("PC01", get_computer())
+                        myform.Button6.PerformClick()
+
+                        Assert.Equal("Microsoft Windows 10 Pro", Wert("select Betriebsystem from computer where computer = 'PC01'"))
+                        Assert.Equal("7XK9P33", Wert("select Seriennummer from computer where computer = 'PC01'"))
+                        Assert.Equal("DEAKTIVIERT", Wert("select Updates from computer where computer = 'PC01'"))
+                        Assert.Equal("Arbeitsplatz", Wert("select AD_Description from computer where computer = 'PC01'"))
+                        Assert.Equal(2L, Wert("select count(*) from computer_sw where computer = 'PC01'"))
+                        Assert.Equal("Windows Update", Wert("select DisplayName from computer_services where computer = 'PC01' and State = 'Stopped'"))
+                        Assert.Equal("10.0.0.21", Wert("select IP from computer_netz where computer = 'PC01'"))
+                        Assert.Equal("Administrator", Wert("select name from computer_admins where computer = 'PC01'"))
+                        Assert.Equal("TEST\mmuster", Wert("select username from computer_username where computer = 'PC01'"))
+                        Assert.Equal("C:\Users\mmuster", Wert("select LocalPath from computer_profiles where computer = 'PC01'"))
+                        Assert.NotNull(Wert("select zuletzt_erreicht from computer where computer = 'PC01'"))
+                        ' die Anzeige zeigt die eingelesenen Werte
+                        Assert.Equal("Windows 10 Pro 64-Bit", GetControlFromName("info_1").Text)
+                        Assert.Equal(2, dv_computer_sw.Count)
+                    End Sub)
+    End Sub
+
+End Class
