@@ -12,7 +12,7 @@ Partial Module Allgemein
     Public myFormf As Filter
 
     ''' <summary>
-    ''' The As DataTable at the end types every name in this list.
+    ''' The As New DataTable at the end types every name in this list and gives each its own empty table.
     ''' </summary>
     Public dt_computer_admins,
            dt_computer_autostart,
@@ -31,7 +31,7 @@ Partial Module Allgemein
            dt_computer_outlook,
            dt_computer_profiles,
            dt_computer_RD_Users,
-           dt_tmp_computer_username As DataTable
+           dt_tmp_computer_username As New DataTable
 
     '===========================================================================================
 

@@ -7,8 +7,8 @@ Partial Module Allgemein
     ''' A single uninstall form instance is kept and reused across calls.
     ''' </summary>
     Private f_sw_deinstall As SW_deinstall
-    Public dt_computer As DataTable
-    Public dv_computer_profiles As DataView
+    Public dt_computer As New DataTable
+    Public dv_computer_profiles As New DataView
 
     Public Sub picture_username_Click()
 

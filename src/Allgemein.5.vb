@@ -3,22 +3,22 @@ Partial Module Allgemein
 
     Public dt_computer_drives As DataTable
 
-    Public dv_computer_admins As DataView
-    Public dv_computer_autostart As DataView
-    Public dv_computer_drives As DataView
-    Public dv_computer_drucker As DataView
-    Public dv_computer_laufwerke As DataView
-    Public dv_computer_netz As DataView
-    Public dv_computer_patches As DataView
-    Public dv_computer_services As DataView
-    Public dv_computer_pnp As DataView
-    Public dv_computer_outlook As DataView
-    Public dv_computer_shares As DataView
-    Public dv_computer_sw As DataView
-    Public dv_computer_user As DataView
-    Public dv_computer_disks As DataView
-    Public dv_computer_partitions As DataView
-    Public dv_computer_RD_Users As DataView
+    Public dv_computer_admins As New DataView
+    Public dv_computer_autostart As New DataView
+    Public dv_computer_drives As New DataView
+    Public dv_computer_drucker As New DataView
+    Public dv_computer_laufwerke As New DataView
+    Public dv_computer_netz As New DataView
+    Public dv_computer_patches As New DataView
+    Public dv_computer_services As New DataView
+    Public dv_computer_pnp As New DataView
+    Public dv_computer_outlook As New DataView
+    Public dv_computer_shares As New DataView
+    Public dv_computer_sw As New DataView
+    Public dv_computer_user As New DataView
+    Public dv_computer_disks As New DataView
+    Public dv_computer_partitions As New DataView
+    Public dv_computer_RD_Users As New DataView
 
 
     ''' <summary>

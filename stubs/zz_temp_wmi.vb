@@ -1,5 +1,0 @@
-Module Wmi
-    Function Moniker(p As String) As Object
-        Throw New NotImplementedException
-    End Function
-End Module
