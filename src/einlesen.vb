@@ -47,6 +47,8 @@ Partial Module Allgemein
             einlesen_antivirus(xpc, vuser, vpwd)
 
             db_computer_erstellen(xpc, xsilent)
+            ' Die Tabellen werden von der Anzeige gelöst und danach neu gebunden.
+            If xsilent = False Then tabellen_lösen(myform)
             dt_computer_erstellen(xpc, xsilent)
             einlesen_zurücksetzen(True)
             If xsilent = False Then db_computer_anzeigen(xpc)
@@ -91,6 +93,13 @@ Partial Module Allgemein
             status_anzeigen(50, "*", "fertig", If(vnicht = "", "", "Nicht erreicht: " & vnicht))
             db_sql_computer_recordsource(True, True)
         End If
+    End Sub
+
+    Private Sub tabellen_lösen(ByVal xcontrol As Control)
+        For Each c As Control In xcontrol.Controls
+            If TypeOf c Is DataGrid Then CType(c, DataGrid).DataSource = Nothing
+            tabellen_lösen(c)
+        Next
     End Sub
 
     '--------------------------------------------------------------------------------------------------
