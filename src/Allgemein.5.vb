@@ -288,6 +288,8 @@ Partial Module Allgemein
         End Try
     End Sub
     Public Sub status_anzeigen(xopacity As Integer, xtext1 As String, Optional xtext2 As String = "", Optional xfehler As String = "", Optional xabbrechen As Boolean = False)
+        ' Showing the status window takes the focus (under Mono); the main window's control gets it back below.
+        Dim aktiv As Control = If(myform.ContainsFocus, myform.ActiveControl, Nothing)
         ' If making the window visible fails, it is shown first and then made visible again.
         Try
             f_status.Visible = True
@@ -313,6 +315,7 @@ Partial Module Allgemein
         If xfehler <> "" Then Call status_ausblenden(True)
 
         Application.DoEvents()
+        If aktiv IsNot Nothing Then aktiv.Focus()
     End Sub
     Public Sub status_ausblenden(Optional xlangsam As Boolean = True)
         Try
