@@ -140,9 +140,12 @@ Partial Module Allgemein
         Return r
     End Function
 
+    ''' <summary>
+    ''' Ein fehlender Wert ist in Textspalten ein Leerzeichen, wie ihn auch db_update_from_datatable schreibt.
+    ''' </summary>
     Private Sub feld_setzen(ByVal r As DataRow, ByVal xspalte As String, ByVal xwert As Object)
-        If IsDBNull(xwert) OrElse CStr(xwert) = "" Then
-            r(xspalte) = DBNull.Value
+        If xwert Is Nothing OrElse IsDBNull(xwert) OrElse CStr(xwert) = "" Then
+            r(xspalte) = If(r.Table.Columns(xspalte).DataType Is GetType(String), " ", DBNull.Value)
         Else
             r(xspalte) = xwert
         End If
@@ -239,14 +242,14 @@ Partial Module Allgemein
             Case 2 : r("Updates") = "Nur benachrichtigen"
             Case 3 : r("Updates") = "Automatisch herunterladen"
             Case 4 : r("Updates") = "Automatisch installieren"
-            Case Else : r("Updates") = DBNull.Value
+            Case Else : feld_setzen(r, "Updates", Nothing)
         End Select
         Dim vie As String = reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Internet Explorer", "svcVersion")
         If vie = "" Then vie = reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Internet Explorer", "Version")
         feld_setzen(r, "IE_Version", vie)
         Dim vversionen() As String = {"16.0", "2016", "15.0", "2013", "14.0", "2010", "12.0", "2007", "11.0", "2003", "10.0", "XP", "9.0", "2000"}
         For Each vapp As String In New String() {"Word", "Excel", "Access", "Outlook"}
-            r("Office_" & vapp) = DBNull.Value
+            feld_setzen(r, "Office_" & vapp, Nothing)
             For i As Integer = 0 To vversionen.Length - 2 Step 2
                 If reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Office\" & vversionen(i) & "\" & vapp & "\InstallRoot", "Path") <> "" Then
                     r("Office_" & vapp) = vversionen(i + 1)
@@ -255,13 +258,13 @@ Partial Module Allgemein
             Next
         Next
         Dim vinstanzen As Object = Nothing, vtypen As Object = Nothing
-        r("SQLServer") = DBNull.Value
-        r("SQLServer_Version") = DBNull.Value
+        feld_setzen(r, "SQLServer", Nothing)
+        feld_setzen(r, "SQLServer_Version", Nothing)
         If reg.EnumValues(HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL", vinstanzen, vtypen) = 0 AndAlso vinstanzen IsNot Nothing AndAlso Not IsDBNull(vinstanzen) Then
             Dim vnamen As New List(Of String)
             For Each vinstanz As Object In vinstanzen
                 vnamen.Add(CStr(vinstanz))
-                If IsDBNull(r("SQLServer_Version")) Then
+                If Trim(r("SQLServer_Version")) = "" Then
                     Dim vid As String = reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL", CStr(vinstanz))
                     feld_setzen(r, "SQLServer_Version", reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Microsoft SQL Server\" & vid & "\Setup", "Version"))
                 End If
@@ -281,7 +284,7 @@ Partial Module Allgemein
         Select Case reg_zahl(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA")
             Case 0 : r("UAC") = "deaktiviert"
             Case 1 : r("UAC") = "aktiviert"
-            Case Else : r("UAC") = DBNull.Value
+            Case Else : feld_setzen(r, "UAC", Nothing)
         End Select
 
         r("zuletzt_erreicht") = Now
@@ -328,7 +331,7 @@ Partial Module Allgemein
             Next
             Dim vduplex As String = reg_text(reg, HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Control\Class\{4D36E972-E325-11CE-BFC1-08002BE10318}\" & Format(CInt(vindex), "0000"), "*SpeedDuplex")
             Select Case vduplex
-                Case "" : r("Duplex") = DBNull.Value
+                Case "" : feld_setzen(r, "Duplex", Nothing)
                 Case "0" : r("Duplex") = "Auto"
                 Case "1", "3", "5" : r("Duplex") = "Halbduplex"
                 Case Else : r("Duplex") = "Vollduplex"
@@ -479,8 +482,8 @@ Partial Module Allgemein
 
     Private Sub einlesen_antivirus(ByVal xpc As String, ByVal xuser As String, ByVal xpwd As String)
         Dim r As DataRow = dt_tmp_computer.Rows(0)
-        r("Antivirus") = DBNull.Value
-        r("antivirus_pattern") = DBNull.Value
+        feld_setzen(r, "Antivirus", Nothing)
+        feld_setzen(r, "antivirus_pattern", Nothing)
         If wmi_zugriff(xpc, xuser, xpwd, "root\SecurityCenter2", True) = False Then Exit Sub
         For Each o As Object In wmi_objekte("AntiVirusProduct")
             feld_setzen(r, "Antivirus", wmi_wert(o, "displayName"))

@@ -13,7 +13,6 @@ Module Umgebung
     Private ReadOnly aufträge As New BlockingCollection(Of Action)
     Private faden As Thread
     Public ReadOnly Meldungen As New List(Of String)
-    Private ReadOnly antworten As New Queue(Of String)
 
     ''' <summary>
     ''' Führt xaktion auf dem Thread der Oberfläche aus; ein Fehler darin wird hier geworfen.
@@ -58,6 +57,10 @@ Module Umgebung
                 cmd.ExecuteNonQuery()
             End Using
         End Using
+        ' Die Test-Hosts werden neu gelesen, Änderungen eines früheren Tests gelten nicht mehr.
+        CType(GetType(Form1).Assembly.GetType("RemoteInfo.Hosts").GetField("geladen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IDictionary).Clear()
+        Meldungen.Clear()
+        Formulare_schließen()
         myform = New Form1
         f_status = New status
         myformP = New prozesse
@@ -81,45 +84,96 @@ Module Umgebung
                       h_db_close()
                       Dim fehler As ExceptionDispatchInfo = Nothing
                       Dim handler As EventHandler = Nothing
+                      ' Die Aktion läuft als Nachricht des Fensters, nicht im Idle-Ereignis (dort laufen unter Mono keine Timer).
                       handler = Sub(s, e)
                                     RemoveHandler Application.Idle, handler
-                                    Try
-                                        xaktion()
-                                    Catch ex As Exception
-                                        fehler = ExceptionDispatchInfo.Capture(ex)
-                                    End Try
-                                    myform.Close()
+                                    myform.BeginInvoke(Sub()
+                                                           Try
+                                                               xaktion()
+                                                               Schritte_abwarten()
+                                                           Catch ex As Exception
+                                                               fehler = ExceptionDispatchInfo.Capture(ex)
+                                                           End Try
+                                                           myform.Close()
+                                                       End Sub)
                                 End Sub
                       AddHandler Application.Idle, handler
+                      Formulare_schließen()
                       Allgemein.Main()
+                      Formulare_schließen()
                       If fehler IsNot Nothing Then fehler.Throw()
                   End Sub)
     End Sub
 
     ''' <summary>
-    ''' Beantwortet die nächsten Meldungsfenster der Reihe nach mit den Schaltflächen xknöpfe ("Ja", "Nein", "OK");
+    ''' Beantwortet die nächsten Meldungsfenster der Reihe nach mit den Schaltflächen xknöpfe ("Yes", "No", "OK");
     ''' der Text jeder Meldung kommt in Meldungen.
     ''' </summary>
-    Sub MsgBox_antworten(ByVal ParamArray xknöpfe() As String)
+    Sub Antworten(ByVal ParamArray xknöpfe() As String)
         For Each k As String In xknöpfe
-            antworten.Enqueue(k)
+            Dim knopf As String = k
+            Im_Fenster(Of Form)(Sub(f)
+                                    Meldungen.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                    f.Controls.OfType(Of Button).First(Function(b) b.Text = knopf).PerformClick()
+                                End Sub, "MessageBoxForm")
         Next
-        Static uhr As System.Windows.Forms.Timer
-        If uhr IsNot Nothing Then Exit Sub
-        uhr = New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler uhr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                     If f.GetType.Name.Contains("MessageBox") AndAlso f.Visible AndAlso antworten.Count > 0 Then
-                                         Dim knopf As String = antworten.Dequeue()
-                                         Meldungen.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                         For Each c As Control In f.Controls
-                                             If TypeOf c Is Button AndAlso (c.Text = knopf OrElse c.Text = "&" & knopf) Then CType(c, Button).PerformClick()
-                                         Next
-                                     End If
-                                 Next
-                             End Sub
-        uhr.Start()
     End Sub
+
+    ''' <summary>
+    ''' Sobald ein Fenster vom Typ T (und mit dem Typnamen xtyp) sichtbar ist, wird xaktion damit ausgeführt;
+    ''' die Schritte laufen der Reihe nach, auch während modaler Fenster.
+    ''' </summary>
+    Sub Im_Fenster(Of T As Form)(ByVal xaktion As Action(Of T), Optional ByVal xtyp As String = Nothing)
+        schritte.Enqueue(Function()
+                             Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso (xtyp Is Nothing OrElse x.GetType.Name = xtyp))
+                             If f Is Nothing Then Return Nothing
+                             ' Als Nachricht des Fensters: der Timer muss weiterlaufen, wenn die Aktion ein modales Fenster öffnet.
+                             Return Sub() f.BeginInvoke(Sub()
+                                                            Try
+                                                                xaktion(f)
+                                                            Catch ex As Exception
+                                                                schritt_fehler = ExceptionDispatchInfo.Capture(ex)
+                                                            End Try
+                                                        End Sub)
+                         End Function)
+        If uhr Is Nothing Then
+            uhr = New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler uhr.Tick, Sub()
+                                     If schritte.Count = 0 Then Exit Sub
+                                     Dim aktion As Action = schritte.Peek()()
+                                     If aktion Is Nothing Then Exit Sub
+                                     schritte.Dequeue()
+                                     aktion()
+                                 End Sub
+            uhr.Start()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Wartet, bis alle erwarteten Fenster erschienen und behandelt sind.
+    ''' </summary>
+    Sub Schritte_abwarten()
+        Dim t As Date = Now
+        While schritte.Count > 0 And (Now - t).TotalSeconds < 20
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+        If schritt_fehler IsNot Nothing Then
+            Dim f As ExceptionDispatchInfo = schritt_fehler
+            schritt_fehler = Nothing
+            schritte.Clear()
+            f.Throw()
+        End If
+        If schritte.Count > 0 Then
+            schritte.Clear()
+            Throw New Exception("Ein erwartetes Fenster ist nicht erschienen.")
+        End If
+    End Sub
+
+    Private schritt_fehler As ExceptionDispatchInfo
+
+    Private ReadOnly schritte As New Queue(Of Func(Of Action))
+    Private uhr As System.Windows.Forms.Timer
 
     ''' <summary>
     ''' Erster Wert einer Abfrage auf der Datenbank des Programms.
@@ -133,5 +187,59 @@ Module Umgebung
             End Using
         End Using
     End Function
+
+    ''' <summary>
+    ''' Computer hinzufügen, in der Liste wählen und einlesen (wie "Werte jetzt einlesen").
+    ''' </summary>
+    Sub Computer_einlesen(ByVal xpc As String)
+        db_computer_hinzufügen(False, xpc)
+        db_sql_computer_recordsource(True, True)
+        myform.computer_select(xpc)
+        einlesen(xpc, False)
+    End Sub
+
+    ''' <summary>
+    ''' Wählt in der Tabelle die Zeile, deren Spalte xspalte den Wert xwert hat.
+    ''' </summary>
+    Sub Zeile_wählen(ByVal xgrid As DataGrid, ByVal xspalte As Integer, ByVal xwert As String)
+        Reiter_zeigen(xgrid)
+        Dim dv As DataView = xgrid.DataSource
+        For i As Integer = 0 To dv.Count - 1
+            If CStr(dv(i)(xspalte)) = xwert Then
+                xgrid.CurrentCell = New DataGridCell(i, xspalte)
+                Exit Sub
+            End If
+        Next
+        Throw New Exception(xwert & " fehlt in der Tabelle.")
+    End Sub
+
+    ''' <summary>
+    ''' Zeigt den Reiter, auf dem das Steuerelement liegt (nur sichtbare Schaltflächen lassen sich klicken).
+    ''' </summary>
+    Sub Reiter_zeigen(ByVal xcontrol As Control)
+        Dim c As Control = xcontrol
+        While c IsNot Nothing
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = c
+            c = c.Parent
+        End While
+        Application.DoEvents()
+    End Sub
+
+    Sub Klicken(ByVal xknopf As Button)
+        Reiter_zeigen(xknopf)
+        xknopf.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Gibt die Formulare frei (unter Mono scheitert sonst ihr Finalizer am Ende des Testlaufs).
+    ''' </summary>
+    Sub Formulare_schließen()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        For Each f As Form In {myform, f_status, myformP, myformU, myFormf, f_d}
+            If f IsNot Nothing Then f.Dispose()
+        Next
+    End Sub
 
 End Module
