@@ -94,7 +94,7 @@ Module Umgebung
                                                            Catch ex As Exception
                                                                fehler = ExceptionDispatchInfo.Capture(ex)
                                                            End Try
-                                                           myform.Close()
+                                                           If Not myform.IsDisposed Then myform.Close()
                                                        End Sub)
                                 End Sub
                       AddHandler Application.Idle, handler
@@ -127,14 +127,19 @@ Module Umgebung
         schritte.Enqueue(Function()
                              Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso (xtyp Is Nothing OrElse x.GetType.Name = xtyp))
                              If f Is Nothing Then Return Nothing
+                             gesehen.Add(f)
                              ' Als Nachricht des Fensters: der Timer muss weiterlaufen, wenn die Aktion ein modales Fenster öffnet.
-                             Return Sub() f.BeginInvoke(Sub()
-                                                            Try
-                                                                xaktion(f)
-                                                            Catch ex As Exception
-                                                                schritt_fehler = ExceptionDispatchInfo.Capture(ex)
-                                                            End Try
-                                                        End Sub)
+                             Return Sub()
+                                        offen += 1
+                                        f.BeginInvoke(Sub()
+                                                          Try
+                                                              xaktion(f)
+                                                          Catch ex As Exception
+                                                              schritt_fehler = ExceptionDispatchInfo.Capture(ex)
+                                                          End Try
+                                                          offen -= 1
+                                                      End Sub)
+                                    End Sub
                          End Function)
         If uhr Is Nothing Then
             uhr = New System.Windows.Forms.Timer With {.Interval = 100}
@@ -154,7 +159,7 @@ Module Umgebung
     ''' </summary>
     Sub Schritte_abwarten()
         Dim t As Date = Now
-        While schritte.Count > 0 And (Now - t).TotalSeconds < 20
+        While (schritte.Count > 0 Or offen > 0) And (Now - t).TotalSeconds < 20
             Application.DoEvents()
             Thread.Sleep(20)
         End While
@@ -171,6 +176,8 @@ Module Umgebung
     End Sub
 
     Private schritt_fehler As ExceptionDispatchInfo
+    Private offen As Integer
+    Private ReadOnly gesehen As New List(Of Form)
 
     Private ReadOnly schritte As New Queue(Of Func(Of Action))
     Private uhr As System.Windows.Forms.Timer
@@ -231,15 +238,16 @@ Module Umgebung
     End Sub
 
     ''' <summary>
-    ''' Gibt die Formulare frei (unter Mono scheitert sonst ihr Finalizer am Ende des Testlaufs).
+    ''' Gibt die Formulare frei, auch geschlossene Dialoge (unter Mono scheitert sonst ihr Finalizer am Ende des Testlaufs).
     ''' </summary>
     Sub Formulare_schließen()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Dispose()
         Next
-        For Each f As Form In {myform, f_status, myformP, myformU, myFormf, f_d}
+        For Each f As Form In gesehen.Concat({myform, f_status, myformP, myformU, myFormf, f_d}).ToList
             If f IsNot Nothing Then f.Dispose()
         Next
+        gesehen.Clear()
     End Sub
 
 End Module
