@@ -350,6 +350,8 @@ Partial Module Allgemein
 		End If
 
 		xeinlesen_alle.ShowDialog()
+		' "Programm anschließend beenden" (Application.Exit im Dialog) beendet unter Mono nur die Schleife des Dialogs.
+		If myform.IsDisposed Then End
 
 	End Sub
 

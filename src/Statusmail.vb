@@ -1310,6 +1310,8 @@ Module statusmail
 
             message.Subject = xsubject
             message.IsBodyHtml = xhtml
+            ' UTF-8 is sent base64-encoded, so the one-line HTML text keeps within the SMTP line length.
+            message.BodyEncoding = System.Text.Encoding.UTF8
             message.Body = xbody
 
             client.Send(message)

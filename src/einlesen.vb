@@ -244,9 +244,8 @@ Partial Module Allgemein
             Case 4 : r("Updates") = "Automatisch installieren"
             Case Else : feld_setzen(r, "Updates", Nothing)
         End Select
-        Dim vie As String = reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Internet Explorer", "svcVersion")
-        If vie = "" Then vie = reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Internet Explorer", "Version")
-        feld_setzen(r, "IE_Version", vie)
+        ' Version wie "9.0.8112" (IE 9) oder "9.11.19041.0" (IE 11), so wertet sie die Statusmail aus
+        feld_setzen(r, "IE_Version", reg_text(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Internet Explorer", "Version"))
         Dim vversionen() As String = {"16.0", "2016", "15.0", "2013", "14.0", "2010", "12.0", "2007", "11.0", "2003", "10.0", "XP", "9.0", "2000"}
         For Each vapp As String In New String() {"Word", "Excel", "Access", "Outlook"}
             feld_setzen(r, "Office_" & vapp, Nothing)

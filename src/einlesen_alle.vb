@@ -20,6 +20,8 @@ Public Class einlesen_alle
             End If
         Catch ex As Exception
         End Try
+        ' Hiding the modal dialog does not end ShowDialog under Mono.
+        Me.Close()
     End Sub
 
     Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
