@@ -97,16 +97,8 @@ Partial Module Allgemein
     ''' Erster Wert der Abfrage als Boolean; NULL oder kein Datensatz gibt False.
     ''' </summary>
     Public Function get_boolean(ByVal xsql As String) As Boolean
-        Dim xwert As Object = Nothing
-        Try
-            h_db_open()
-            Dim xditcom As New OleDbCommand(xsql, v_db)
-            xwert = xditcom.ExecuteScalar
-        Catch ex As Exception
-        End Try
-        h_db_close()
-        If xwert Is Nothing OrElse IsDBNull(xwert) Then Return False
-        Return CBool(xwert)
+        Dim xwert As String = class_h_db.get_string(xsql)
+        Return xwert <> "" AndAlso CBool(xwert)
     End Function
 
     ''' <summary>
