@@ -84,6 +84,19 @@ Public Class HauptfensterTests
     End Sub
 
     <Fact>
+    Public Sub Computerliste_und_Werte_des_Computers_in_die_Zwischenablage()
+        Im_Programm(Sub()
+                        Computer_einlesen("PC01")
+                        db_sql_computer_recordsource(True, True)
+                        myform.Button14.PerformClick()
+                        Assert.Equal("PC01" & vbTab & "Microsoft Windows 10 Pro" & vbCrLf, Clipboard.GetText())
+                        myform.computer_select("PC01")
+                        myform.Button17.PerformClick()
+                        Assert.Contains("Modell" & vbTab & "OptiPlex 7060" & vbCrLf, Clipboard.GetText())
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Last_detected_zeigt_die_neu_erkannten_Eintraege()
         Dim zeilen As New List(Of String)
         Im_Programm(Sub()
