@@ -572,9 +572,9 @@ Partial Public Class Form1
             End If
         Next
     End Sub
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged
-        ' Nur eine Änderung durch den Benutzer wird für den Computer gespeichert.
-        If RadioButton1.Focused Or RadioButton2.Focused Then db_computer_user_pwd_setzen()
+    Private Sub RadioButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click, RadioButton2.Click
+        ' Nur die Wahl durch den Benutzer wird für den Computer gespeichert (nicht das Setzen beim Anzeigen).
+        db_computer_user_pwd_setzen()
     End Sub
     Private Sub user_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles user.TextChanged, pwd.TextChanged
         If (user.Focused Or pwd.Focused) And Len(user.Text) > 0 Then RadioButton2.Checked = True

@@ -237,7 +237,7 @@ Partial Module Allgemein
 
         ' --- Werte aus der Registry
         Dim reg As Object = WMIService.Get("StdRegProv")
-        Select Case reg_zahl(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Windows\CurrentVersion\WindowsUpdate\Auto Update", "AUOptions")
+        Select Case CInt(If(reg_zahl(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Windows\CurrentVersion\WindowsUpdate\Auto Update", "AUOptions"), -1))
             Case 1 : r("Updates") = "DEAKTIVIERT"
             Case 2 : r("Updates") = "Nur benachrichtigen"
             Case 3 : r("Updates") = "Automatisch herunterladen"
@@ -280,11 +280,8 @@ Partial Module Allgemein
             End If
         Next
         feld_setzen(r, "DotNetFramework", String.Join(" ", vnet))
-        Select Case reg_zahl(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA")
-            Case 0 : r("UAC") = "deaktiviert"
-            Case 1 : r("UAC") = "aktiviert"
-            Case Else : feld_setzen(r, "UAC", Nothing)
-        End Select
+        Dim vuac As Object = reg_zahl(reg, HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Windows\CurrentVersion\Policies\System", "EnableLUA")
+        feld_setzen(r, "UAC", If(vuac Is Nothing, Nothing, If(vuac = 0, "deaktiviert", "aktiviert")))
 
         r("zuletzt_erreicht") = Now
         r("zuletzt_erreicht_ping") = Now
