@@ -17,13 +17,7 @@ Partial Module Allgemein
     ''' Startet xbefehl über WMI (Win32_Process.Create) auf dem Computer; True, wenn der Prozess läuft.
     ''' </summary>
     Public Function prozess_starten(ByVal xpc As String, ByVal xbefehl As String, ByVal xhidden As Boolean) As Boolean
-        Dim wuser As String = ""
-        Dim wpwd As String = ""
-        If Len(myform.user.Text) > 0 Then
-            wuser = myform.user.Text
-            wpwd = myform.pwd.Text
-        End If
-        If wmi_zugriff(xpc, wuser, wpwd, "root\cimv2", False) = False Then Return False
+        If wmi_verbinden(xpc) = False Then Return False
         Try
             Dim startup As Object = WMIService.Get("Win32_ProcessStartup").SpawnInstance_()
             ' ShowWindow 0 = SW_HIDE, 1 = SW_SHOWNORMAL
@@ -44,14 +38,21 @@ Partial Module Allgemein
     '--------------------------------------------------------------------------------------------------
     ' Registry (HKEY_LOCAL_MACHINE) des gewählten Computers über WMI StdRegProv
 
-    Private Function registry_verbinden(ByVal xpc As String) As Object
+    ''' <summary>
+    ''' WMI-Verbindung zum Computer, als der Benutzer aus "Verbinden als" (user/pwd), wenn einer eingetragen ist.
+    ''' </summary>
+    Private Function wmi_verbinden(ByVal xpc As String) As Boolean
         Dim wuser As String = ""
         Dim wpwd As String = ""
         If Len(myform.user.Text) > 0 Then
             wuser = myform.user.Text
             wpwd = myform.pwd.Text
         End If
-        If wmi_zugriff(xpc, wuser, wpwd, "root\cimv2", False) = False Then Return Nothing
+        Return wmi_zugriff(xpc, wuser, wpwd, "root\cimv2", False)
+    End Function
+
+    Private Function registry_verbinden(ByVal xpc As String) As Object
+        If wmi_verbinden(xpc) = False Then Return Nothing
         Return WMIService.Get("StdRegProv")
     End Function
 
