@@ -265,9 +265,8 @@ Partial Public Class Form1
         fso = CreateObject("Scripting.FileSystemObject")
         For k = 0 To Files.Items.Count - 1
             as_source = Files.Items(k)
-            ' InStrRev gives 0 when there is no backslash, so the whole entry is used as the file
-            ' name. "C:\a\b.txt" yields "b.txt".
-            dateiname = Mid(as_source, InStrRev(as_source, "\") + 1)
+            ' The file name of the chosen path: "C:\a\b.txt" yields "b.txt" (as in Button18).
+            dateiname = IO.Path.GetFileName(as_source)
             as_ziel = akt_drive & "\" & dateiname
             ' True overwrites files that already exist at the target.
             fso.CopyFile(as_source, as_ziel, True)
@@ -346,7 +345,11 @@ Partial Public Class Form1
         Dim computer As String
         computer = get_computer()
         If computer = " " Then Exit Sub
+        Dim aktiv As Control = ActiveControl
         antwort = MsgBox("Soll die Bemerkung gespeichert werden?", vbYesNo + vbQuestion, "")
+        ' Under Mono the message box does not give the focus back to the clicked control (a click into the list
+        ' goes to its inner item control), and the list then ignores the choice.
+        If aktiv IsNot Nothing Then If TypeOf aktiv.Parent Is ListView Then aktiv.Parent.Focus() Else aktiv.Focus()
         ' 7 is "No"; the comment is then not saved.
         If antwort = 7 Then Exit Sub
 
@@ -590,6 +593,7 @@ Partial Public Class Form1
             Exit Sub
         End If
         einlesen_domain(domain, False)
+        db_sql_computer_recordsource(True, True)
         status_ausblenden(True)
     End Sub
     Private Sub Button15_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button15.Click

@@ -211,6 +211,7 @@ Module db
             End If
             If h_get_db_wert_date("select zuletzt_erreicht from computer where computer = '" & sql_maskieren(xpc) & "'") > vzuletzt_erreicht Then
                 tabellen_einlesen(xpc)
+                status_ausblenden(True)
             End If
 
             If IsDBNull(dv_computer(0)("verbinden_als_user")) Then
@@ -1300,7 +1301,7 @@ Module db
         h_db_open()
         Dim xtablename As String
         xtablename = "Computer"
-        dt_computer.Clear()
+        If xpc = "*" Then dt_computer.Clear()
         status_anzeigen(50, "Tabellen aus Datenbank ermitteln ...", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & "  ORDER BY computer"
         dt_tmp_computer = h_db_dt(vprimärschlüssel, mysql, True)
@@ -1546,6 +1547,8 @@ Module db
             dt_computer_partitions = dt_tmp_computer_partitions.Copy
             dt_computer_profiles = dt_tmp_computer_profiles.Copy
             dt_computer_RD_Users = dt_tmp_computer_RD_Users.Copy
+        Else
+            dt_computer_erstellen(xpc, True)
         End If
         h_db_close()
 

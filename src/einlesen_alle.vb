@@ -11,6 +11,8 @@ Public Class einlesen_alle
         Application.DoEvents()
         Dim domain As Boolean = False
         If domain_einlesen.Checked Then domain = True
+        ' Under Mono this modal dialog keeps the other windows disabled, so the status window's Abbrechen would not react.
+        f_status.Enabled = True
         Allgemein.einlesen_alle_start(False, domain)
         ' Runs only after the reread call has returned.
         If Mail_chb.Checked Then statusmail.create_mail()

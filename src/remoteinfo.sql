@@ -1,4 +1,5 @@
--- RemoteInfo database at version 1 (update_tables upgrades it on the first start); names compare without case, as in Jet.
+-- RemoteInfo database at version 1 (update_tables upgrades it on the first start); names compare without case, as in Jet,
+-- and a Yes/No (BIT) column never holds Null.
 CREATE TABLE einstellungen (Version INT, WindowsDomain VARCHAR(250), letztes_Statusmail DATETIME, erreicht_tage INT,
   SMTP_Server VARCHAR(250), SMTP_from VARCHAR(250), SMTP_To VARCHAR(250), SMTP_cc VARCHAR(250));
 INSERT INTO einstellungen (Version, erreicht_tage) VALUES (1, 21);
@@ -35,7 +36,8 @@ CREATE TABLE computer_partitions (computer VARCHAR(50) COLLATE NOCASE, Disk_inde
 CREATE TABLE computer_shares (computer VARCHAR(50) COLLATE NOCASE, Name VARCHAR(100), Pfad VARCHAR(250), Beschreibung VARCHAR(250));
 
 CREATE TABLE domain_user (username VARCHAR(100) COLLATE NOCASE, Full_name VARCHAR(250), loginscript VARCHAR(250), passwordexpired INT,
-  Beschreibung1 VARCHAR(250), accountdisabled BIT, accountlockout BIT, datum_angelegt DATETIME, datum_gelöscht DATETIME);
+  Beschreibung1 VARCHAR(250), accountdisabled BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0,
+  accountlockout BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0, datum_angelegt DATETIME, datum_gelöscht DATETIME);
 CREATE TABLE domain_computer (computername VARCHAR(100) COLLATE NOCASE, datum_angelegt DATETIME, datum_gelöscht DATETIME);
 CREATE TABLE domain_groups (Groupname VARCHAR(100) COLLATE NOCASE, datum_angelegt DATETIME, datum_gelöscht DATETIME);
 CREATE TABLE domain_domainadmins (username VARCHAR(100) COLLATE NOCASE, datum_angelegt DATETIME, datum_gelöscht DATETIME);

@@ -4,7 +4,8 @@
 ' translated: "delete * from", #MM/dd/yyyy hh:mm:ss# and 'dd-MM-yyyy hh:mm:ss' date literals (stored as
 ' 'yyyy-MM-dd HH:mm:ss' so that they compare and sort as dates), "SET table.column =", "ALTER TABLE ..
 ' ALTER COLUMN" (SQLite columns have no fixed type, so only the column's existence is checked), "INT IDENTITY",
-' Jet's True = -1 / False = 0 (also for parameters), and the Jet functions First, Left and Mid.
+' Jet's True = -1 / False = 0 (also for parameters), Jet's Yes/No (BIT) columns that never hold Null (a row
+' without a value, or given Null, reads False), and the Jet functions First, Left and Mid.
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -124,6 +125,10 @@ Namespace Global.System.Data.OleDb
                 Using r As SqliteDataReader = c.ExecuteReader()
                     Dim dt As New DataTable
                     dt.Load(r)
+                    ' As in Jet's adapter, the table takes no NOT NULL from the schema (the BIT columns).
+                    For Each spalte As DataColumn In dt.Columns
+                        spalte.AllowDBNull = True
+                    Next
                     Return New OleDbDataReader(dt)
                 End Using
             End Using
@@ -204,6 +209,7 @@ Namespace Global.System.Data.OleDb
             Dim m As Match = Regex.Match(s, "^\s*alter\s+table\s+(\w+)\s+alter\s+column\s+(\w+)", RegexOptions.IgnoreCase)
             If m.Success Then Return "SELECT " & m.Groups(2).Value & " FROM " & m.Groups(1).Value & " LIMIT 0"
             ' String literals are translated apart from the rest, so words inside them stay as they are.
+            Dim ddl As Boolean = Regex.IsMatch(s, "^\s*(create|alter)\s+table\b", RegexOptions.IgnoreCase)
             Dim teile() As String = Regex.Split(s, "('(?:[^']|'')*')")
             For i As Integer = 0 To teile.Length - 1
                 If teile(i).StartsWith("'") Then
@@ -213,6 +219,7 @@ Namespace Global.System.Data.OleDb
                     t = Regex.Replace(t, "#(\d{2})/(\d{2})/(\d{4}) (\d{2}:\d{2}:\d{2})#", "'$3-$1-$2 $4'")
                     t = Regex.Replace(t, "\bdelete\s+\*\s+from\b", "DELETE FROM", RegexOptions.IgnoreCase)
                     t = Regex.Replace(t, "\bset\s+\w+\.(\w+)\s*=", "SET $1 =", RegexOptions.IgnoreCase)
+                    If ddl Then t = Regex.Replace(t, "\bbit\b", "BIT NOT NULL ON CONFLICT REPLACE DEFAULT 0", RegexOptions.IgnoreCase)
                     t = Regex.Replace(t, "\bint\s+identity\b", "INTEGER PRIMARY KEY", RegexOptions.IgnoreCase)
                     t = Regex.Replace(t, "\btrue\b", "-1", RegexOptions.IgnoreCase)
                     t = Regex.Replace(t, "\bfalse\b", "0", RegexOptions.IgnoreCase)
