@@ -7,6 +7,7 @@ Public Class DomainTests
     Public Sub Domain_einlesen_uebernimmt_die_Domain_und_markiert_Verschwundene()
         Im_Programm(Sub()
                         myform.DomainEinlesenToolStripMenuItem.PerformClick()
+                        Assert.Equal("2", myform.computer_anzahl.Text)
                         Assert.Equal("Max Muster", Wert("select Full_name from domain_user where username = 'mmuster'"))
                         Assert.Equal(#2/1/2019 9:30:00 AM#, Wert("select created from domain_user where username = 'mmuster'"))
                         Assert.NotEqual(DBNull.Value, Wert("select datum_gelöscht from domain_user where username = 'altuser'"))

@@ -162,8 +162,8 @@ Public Class HauptfensterTests
 
     <Fact>
     Public Sub Dateien_auf_den_Computer_kopieren()
-        ' Ein Pfad wie unter Windows (MONO_IOMAP=all)
-        Dim quelle As String = IO.Path.Combine(IO.Path.GetTempPath(), "liesmich_test.txt").Replace("/", "\")
+        ' Ein Pfad, wie ihn der Dateidialog liefert
+        Dim quelle As String = IO.Path.Combine(IO.Path.GetTempPath(), "liesmich_test.txt")
         IO.File.WriteAllText(quelle, "x")
         Dim ziel As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "PC01", "D", "Temp", "liesmich_test.txt")
         If IO.File.Exists(ziel) Then IO.File.Delete(ziel)

@@ -38,7 +38,13 @@ Public Class RemoteTests
                         AddHandler f_status.Label1.TextChanged, Sub()
                                                                     If f_status.Label1.Text.StartsWith("Computer einlesen 1/") Then f_status.Button1.PerformClick()
                                                                 End Sub
-                        einlesen_alle_start(False, False)
+                        ' aus dem Dialog "Werte einlesen (selektierte Computer)"
+                        Im_Fenster(Of einlesen_alle)(Sub(f)
+                                                         f.Mail_chb.Checked = False
+                                                         f.Button2.PerformClick()
+                                                     End Sub)
+                        myform.WerteEinelsenselektierteComputerToolStripMenuItem.PerformClick()
+                        Schritte_abwarten()
                         Assert.NotEqual(DBNull.Value, Wert("select zuletzt_erreicht from computer where computer = 'localhost'"))
                         Assert.Equal(DBNull.Value, Wert("select zuletzt_erreicht from computer where computer = 'PC01'"))
                     End Sub,
@@ -56,10 +62,19 @@ Public Class RemoteTests
                         Im_Fenster(Of prozesse)(Sub(f)
                                                     Dim dt As DataTable = f.prozessliste.DataSource
                                                     zeilen = dt.Rows.Count
-                                                    f.prozessliste.CurrentCell = New DataGridCell(dt.Rows.IndexOf(dt.Select("Name = 'notepad.exe'")(0)), 0)
+                                                    ' die letzte Zeile, gewählt wie mit einem Klick auf ihren Kopf
+                                                    Dim zeile As Integer = dt.Rows.IndexOf(dt.Select("Name = 'notepad.exe'")(0))
+                                                    f.prozessliste.CurrentCell = New DataGridCell(zeile, 0)
+                                                    f.prozessliste.Select(zeile)
                                                     GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {EventArgs.Empty})
                                                     Assert.Equal(zeilen - 1, CType(f.prozessliste.DataSource, DataTable).Rows.Count)
-                                                    f.Close()
+                                                    ' ein Klick in die kürzere Liste
+                                                    Dim r = f.prozessliste.GetCellBounds(0, 0)
+                                                    Try
+                                                        GetType(DataGrid).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
+                                                    Finally
+                                                        f.Close()
+                                                    End Try
                                                 End Sub)
                         Antworten("Yes", "OK")
                         myform.Button1.PerformClick()

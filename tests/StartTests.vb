@@ -8,7 +8,10 @@ Public Class StartTests
         Ausführen(Sub()
                       Datenbank_neu(False)
                       Assert.Equal(1.0, h_get_db_wert_double("select version from einstellungen"))
+                      h_db_execute_sql("", "insert into computer (computer) values ('PC01')")
                       Update.update_prüfen()
+                      ' Ja/Nein-Spalten sind wie in Jet nie Null
+                      Assert.Equal(False, Wert("select AD_Accountdisabled from computer"))
                       Assert.Equal(44L, Wert("select version from einstellungen"))
                       Assert.Equal(10L, Wert("select count(*) from psexec"))
                       Assert.Equal(0L, Wert("select count(*) from pragma_table_info('domain_user') where name = 'accountlockout'"))
@@ -27,7 +30,7 @@ Public Class StartTests
                         Assert.Equal(44.0, h_get_db_wert_double("select version from einstellungen"))
                     End Sub,
                     Sub()
-                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC02', 'Windows 7', 0)")
+                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem) values ('PC02', 'Windows 7')")
                         h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC01', 'Windows 10', 0)")
                         h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC03', 'Windows 10', -1)")
                     End Sub)
@@ -59,6 +62,20 @@ Public Class StartTests
                         ' die Anzeige zeigt die eingelesenen Werte
                         Assert.Equal("Windows 10 Pro 64-Bit", GetControlFromName("info_1").Text)
                         Assert.Equal(2, dv_computer_sw.Count)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Auswahl_zeigt_die_Werte_eines_anderen_Laufs()
+        Im_Programm(Sub()
+                        Computer_einlesen("PC01")
+                        Computer_einlesen("PC02")
+                        ' ein zweiter Lauf (/einlesen) hat PC01 später neu eingelesen
+                        Wert("update computer set Modell = 'OptiPlex 7090', zuletzt_erreicht = '2099-01-01 00:00:00' where computer = 'PC01'")
+                        myform.computer_select("PC01")
+                        Assert.Equal("OptiPlex 7090", GetControlFromName("info_3").Text)
+                        myform.computer_select("PC02")
+                        Assert.Equal("PC02", dv_computer(0)("computer"))
                     End Sub)
     End Sub
 
