@@ -67,8 +67,8 @@ Public Class HauptfensterTests
                         Assert.Equal(1L, Wert("select count(*) from computer"))
                     End Sub,
                     Sub()
-                        h_db_execute_sql("", "insert into computer (computer, AD_Accountdisabled) values ('PC02', 0)")
-                        h_db_execute_sql("", "insert into computer (computer, AD_Accountdisabled) values ('PC03', 0)")
+                        h_db_execute_sql("", "insert into computer (computer) values ('PC02')")
+                        h_db_execute_sql("", "insert into computer (computer) values ('PC03')")
                     End Sub)
     End Sub
 

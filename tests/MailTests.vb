@@ -112,7 +112,7 @@ Public Class MailTests
                     End Sub,
                     Sub()
                         Einstellungen(smtp)()
-                        h_db_execute_sql("", "insert into computer (computer, AD_Accountdisabled) values ('PC01', 0)")
+                        h_db_execute_sql("", "insert into computer (computer) values ('PC01')")
                     End Sub)
     End Sub
 

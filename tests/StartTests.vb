@@ -31,7 +31,7 @@ Public Class StartTests
                     End Sub,
                     Sub()
                         h_db_execute_sql("", "insert into computer (computer, Betriebsystem) values ('PC02', 'Windows 7')")
-                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC01', 'Windows 10', 0)")
+                        h_db_execute_sql("", "insert into computer (computer, Betriebsystem) values ('PC01', 'Windows 10')")
                         h_db_execute_sql("", "insert into computer (computer, Betriebsystem, AD_Accountdisabled) values ('PC03', 'Windows 10', -1)")
                     End Sub)
         Assert.Equal({"PC01/Windows 10", "PC02/Windows 7"}, liste)
