@@ -206,10 +206,10 @@ Module db
                 .RowFilter = "Computer = '" & xpc & "'"
             End With
             Dim vzuletzt_erreicht As Date
-            If Not IsDBNull(dv_computer(0)("zuletzt_erreicht")) Then
+            If dv_computer.Count > 0 AndAlso Not IsDBNull(dv_computer(0)("zuletzt_erreicht")) Then
                 vzuletzt_erreicht = dv_computer(0)("zuletzt_erreicht")
             End If
-            If h_get_db_wert_date("select zuletzt_erreicht from computer where computer = '" & sql_maskieren(xpc) & "'") > vzuletzt_erreicht Then
+            If dv_computer.Count = 0 OrElse h_get_db_wert_date("select zuletzt_erreicht from computer where computer = '" & sql_maskieren(xpc) & "'") > vzuletzt_erreicht Then
                 tabellen_einlesen(xpc)
                 status_ausblenden(True)
             End If
@@ -388,6 +388,10 @@ Module db
                 vcontrol = GetControlFromName("info_9")
                 vcontrol.Text = vuser
             End If
+            ' Mono's read-only DataGrid keeps the row count of the old filter (rows missing or blank); unbound first, it counts the new rows.
+            For Each vgrid As DataGrid In {myform.Net, myform.sw, myform.Drucker, myform.Laufwerke, myform.disks, myform.Partitions, myform.shares, myform.Services, myform.PNP, myform.Autostart, myform.User1, myform.Admins, myform.Patches, myform.Outlook, myform.Profiles, myform.RD_Users}
+                vgrid.DataSource = Nothing
+            Next
             'drives
             With dv_computer_drives
                 .Table = dt_computer_drives

@@ -76,6 +76,24 @@ Public Class StartTests
                         Assert.Equal("OptiPlex 7090", GetControlFromName("info_3").Text)
                         myform.computer_select("PC02")
                         Assert.Equal("PC02", dv_computer(0)("computer"))
+                        ' er hat auch PC05 (eingelesen) und PC03 (nicht erreicht) hinzugefügt, die Liste zeigt sie nach dem Filtern
+                        Wert("insert into computer (computer, Modell, zuletzt_erreicht) values ('PC05', 'ThinkCentre M70', '2099-01-01 00:00:00')")
+                        Wert("insert into computer_sw (computer, Beschreibung) values ('PC05', 'Firefox')")
+                        Wert("insert into computer (computer) values ('PC03')")
+                        db_sql_computer_recordsource(True, True)
+                        ' ein Fehlerfenster wird geschlossen, damit der Test scheitert statt zu warten
+                        Dim wache As New System.Windows.Forms.Timer With {.Interval = 500, .Enabled = True}
+                        AddHandler wache.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList.ForEach(Sub(f) f.Close())
+                        Reiter_zeigen(myform.sw)
+                        myform.computer_select("PC03")
+                        Assert.Equal("PC konnte nicht erreicht werden", f_status.Label3.Text)
+                        myform.computer_select("PC05")
+                        Assert.Equal("ThinkCentre M70", GetControlFromName("info_3").Text)
+                        ' die Tabelle zeigt nach dem PC ohne Zeilen die Software von PC05
+                        Assert.Equal(1, myform.sw.VisibleRowCount)
+                        myform.computer_select("PC01")
+                        Assert.Equal("OptiPlex 7090", GetControlFromName("info_3").Text)
+                        wache.Dispose()
                     End Sub)
     End Sub
 
