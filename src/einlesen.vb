@@ -97,7 +97,11 @@ Partial Module Allgemein
 
     Private Sub tabellen_lösen(ByVal xcontrol As Control)
         For Each c As Control In xcontrol.Controls
-            If TypeOf c Is DataGrid Then CType(c, DataGrid).DataSource = Nothing
+            If TypeOf c Is DataGrid Then
+                ' Mono keeps a grid's selected rows across the unbinding (see db_computer_anzeigen): cleared first.
+                GetType(DataGrid).GetMethod("ResetSelection", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, Nothing)
+                CType(c, DataGrid).DataSource = Nothing
+            End If
             tabellen_lösen(c)
         Next
     End Sub

@@ -93,6 +93,16 @@ Public Class StartTests
                         Assert.Equal(1, myform.sw.VisibleRowCount)
                         myform.computer_select("PC01")
                         Assert.Equal("OptiPlex 7090", GetControlFromName("info_3").Text)
+                        ' eine gewählte Zeile (Klick auf den Zeilenkopf) bleibt weder über "Werte jetzt einlesen", das die Tabellen löst,
+                        ' noch für einen PC mit weniger Zeilen stehen
+                        Tabelle_klicken(myform.sw, 1, -1)
+                        Assert.True(myform.sw.IsSelected(1))
+                        einlesen("PC01", False)
+                        Assert.Equal(2, myform.sw.VisibleRowCount)
+                        Tabelle_klicken(myform.sw, 1, -1)
+                        myform.computer_select("PC05")
+                        Tabelle_klicken(myform.sw, 0, 2)
+                        Assert.Equal("Firefox", myform.sw(0, 2))
                         wache.Dispose()
                     End Sub)
     End Sub

@@ -61,6 +61,10 @@ Module Umgebung
         CType(GetType(Form1).Assembly.GetType("RemoteInfo.Hosts").GetField("geladen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IDictionary).Clear()
         Meldungen.Clear()
         Formulare_schließen()
+        ' Die DataViews des Moduls sind wie beim Start neu: die Tabellen geschlossener Fenster hören nicht mehr mit.
+        For Each f As Reflection.FieldInfo In GetType(Allgemein).GetFields().Where(Function(x) x.FieldType Is GetType(DataView))
+            f.SetValue(Nothing, New DataView)
+        Next
         myform = New Form1
         f_status = New status
         myformP = New prozesse
@@ -218,6 +222,17 @@ Module Umgebung
             End If
         Next
         Throw New Exception(xwert & " fehlt in der Tabelle.")
+    End Sub
+
+    ''' <summary>
+    ''' Ein Mausklick in der Tabelle auf die Zeile xzeile, in die Spalte xspalte oder (-1) auf den Zeilenkopf.
+    ''' </summary>
+    Sub Tabelle_klicken(ByVal xgrid As DataGrid, ByVal xzeile As Integer, ByVal xspalte As Integer)
+        Dim r = xgrid.GetCellBounds(xzeile, Math.Max(xspalte, 0))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, If(xspalte < 0, r.X - 3, r.X + 3), r.Y + 3, 0)
+        For Each m As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGrid).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(xgrid, {e})
+        Next
     End Sub
 
     ''' <summary>
