@@ -146,8 +146,8 @@ Partial Module Allgemein
 			End Select
 		Next
 
-		' Mono's DataGrid keeps the selected row of the old table; in a shorter one the next click then fails.
-		myformP.prozessliste.UnSelect(myformP.prozessliste.CurrentRowIndex)
+		' Mono's DataGrid keeps the selected rows of the old table; in a shorter one the next click then fails.
+		tabellen_lösen(myformP)
 		myformP.prozessliste.DataSource = DT
 
 		myformP.prozessliste.ReadOnly = True

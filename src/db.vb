@@ -389,11 +389,7 @@ Module db
                 vcontrol.Text = vuser
             End If
             ' Mono's read-only DataGrid keeps the row count of the old filter (rows missing or blank); unbound first, it counts the new rows.
-            ' It also keeps its selected rows across the unbinding (the next click reaches for a row the new PC lacks): they are cleared while the old rows are bound.
-            For Each vgrid As DataGrid In {myform.Net, myform.sw, myform.Drucker, myform.Laufwerke, myform.disks, myform.Partitions, myform.shares, myform.Services, myform.PNP, myform.Autostart, myform.User1, myform.Admins, myform.Patches, myform.Outlook, myform.Profiles, myform.RD_Users}
-                GetType(DataGrid).GetMethod("ResetSelection", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(vgrid, Nothing)
-                vgrid.DataSource = Nothing
-            Next
+            tabellen_lösen(myform)
             'drives
             With dv_computer_drives
                 .Table = dt_computer_drives

@@ -95,10 +95,11 @@ Partial Module Allgemein
         End If
     End Sub
 
-    Private Sub tabellen_lösen(ByVal xcontrol As Control)
+    Public Sub tabellen_lösen(ByVal xcontrol As Control)
         For Each c As Control In xcontrol.Controls
             If TypeOf c Is DataGrid Then
-                ' Mono keeps a grid's selected rows across the unbinding (see db_computer_anzeigen): cleared first.
+                ' Mono keeps a grid's selected rows across the unbinding (the next click reaches for a row the new table lacks):
+                ' they are cleared while the old rows are bound.
                 GetType(DataGrid).GetMethod("ResetSelection", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, Nothing)
                 CType(c, DataGrid).DataSource = Nothing
             End If

@@ -62,16 +62,13 @@ Public Class RemoteTests
                         Im_Fenster(Of prozesse)(Sub(f)
                                                     Dim dt As DataTable = f.prozessliste.DataSource
                                                     zeilen = dt.Rows.Count
-                                                    ' die letzte Zeile, gewählt wie mit einem Klick auf ihren Kopf
-                                                    Dim zeile As Integer = dt.Rows.IndexOf(dt.Select("Name = 'notepad.exe'")(0))
-                                                    f.prozessliste.CurrentCell = New DataGridCell(zeile, 0)
-                                                    f.prozessliste.Select(zeile)
+                                                    ' die letzte Zeile, gewählt mit einem Klick auf ihren Kopf
+                                                    Tabelle_klicken(f.prozessliste, dt.Rows.IndexOf(dt.Select("Name = 'notepad.exe'")(0)), -1)
                                                     GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {EventArgs.Empty})
                                                     Assert.Equal(zeilen - 1, CType(f.prozessliste.DataSource, DataTable).Rows.Count)
                                                     ' ein Klick in die kürzere Liste
-                                                    Dim r = f.prozessliste.GetCellBounds(0, 0)
                                                     Try
-                                                        GetType(DataGrid).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
+                                                        Tabelle_klicken(f.prozessliste, 0, 0)
                                                     Finally
                                                         f.Close()
                                                     End Try
