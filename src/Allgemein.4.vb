@@ -157,7 +157,7 @@ Partial Module Allgemein
             Select Case sid
                 ' These SIDs are refused before any WMI connection is made. The comparison is
                 ' exact text.
-                Case "S-1-5-20", "S-1-5-19", "S-1-5-189"
+                Case "S-1-5-20", "S-1-5-19", "S-1-5-18"
                     MsgBox("Profile von BuildIn-Users können nicht gelöscht werden.", MsgBoxStyle.Critical, title)
                     Return
                 Case Else
@@ -198,11 +198,13 @@ Partial Module Allgemein
                 status_anzeigen(50, "*", "", "Mehr als ein Profil betroffen.", False)
                 Application.DoEvents()
                 status_ausblenden(True)
+                myform.Cursor = Cursors.Default
                 Exit Sub
             ElseIf wmiobjects.count = 0 Then
                 status_anzeigen(50, "*", "", "Das Profil '" & name & "' (" & sid & ") wurde nicht gefunden.", False)
                 Application.DoEvents()
                 status_ausblenden(True)
+                myform.Cursor = Cursors.Default
                 Exit Sub
             End If
 
@@ -212,6 +214,7 @@ Partial Module Allgemein
                     status_anzeigen(50, "*", "", "Das Profil '" & name & "' (" & sid & ") ist geladen und kann nicht gelöscht werden.", False)
                     Application.DoEvents()
                     status_ausblenden(True)
+                    myform.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
@@ -279,7 +282,9 @@ Partial Module Allgemein
             Application.DoEvents()
 
         Catch
-
+            status_ausblenden(True)
+            myform.Cursor = Cursors.Default
+            MsgBox("Beim Löschen des Profiles ist ein Fehler aufgetreten (" & Err.Description & ").", MsgBoxStyle.Critical, title)
         End Try
 
     End Sub
@@ -309,9 +314,9 @@ Partial Module Allgemein
             ' Columns 1 to 3 fill the form labels. Column 8 holds the uninstall command.
             fld1 = myform.sw(row, 1)
             fld2 = myform.sw(row, 2)
-            fld3 = myform.sw(row, 3)
+            fld3 = myform.sw(row, 3) & ""
 
-            Dim uninstallstring As String = myform.sw(row, 8)
+            Dim uninstallstring As String = myform.sw(row, 8) & ""
 
             myform.Cursor = Cursors.WaitCursor
             Application.DoEvents()
@@ -320,7 +325,7 @@ Partial Module Allgemein
 
             Application.DoEvents()
 
-            If wmi_zugriff(wcomputer, "", "", "root\cimv2", True) = False Then
+            If wmi_zugriff(wcomputer, myform.user.Text, myform.pwd.Text, "root\cimv2", True) = False Then
                 status_anzeigen(50, "*", "", "'" & wcomputer & "' ist via WMI nicht erreichbar!", False)
                 Application.DoEvents()
                 status_ausblenden(True)

@@ -240,12 +240,14 @@ Partial Module Allgemein
                 Call status_anzeigen(50, "*", "", "Mehr als ein Service betroffen")
                 Application.DoEvents()
                 Call status_ausblenden(True)
+                myform.Cursor = Cursors.Default
                 Exit Sub
             End If
             If xservices.count = 0 Then
                 Call status_anzeigen(50, "*", "", "Das Service '" & anzeige & "' wurde nicht gefunden.")
                 Application.DoEvents()
                 Call status_ausblenden(True)
+                myform.Cursor = Cursors.Default
                 Exit Sub
             End If
 
@@ -285,6 +287,9 @@ Partial Module Allgemein
             myform.Cursor = Cursors.Default
             Application.DoEvents()
         Catch
+            Call status_ausblenden(True)
+            myform.Cursor = Cursors.Default
+            MsgBox("Beim Service ist ein Fehler aufgetreten (" & Err.Description & ").", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Service")
         End Try
     End Sub
     Public Sub status_anzeigen(xopacity As Integer, xtext1 As String, Optional xtext2 As String = "", Optional xfehler As String = "", Optional xabbrechen As Boolean = False)

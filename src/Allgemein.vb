@@ -234,6 +234,12 @@ Partial Module Allgemein
                     computername1 = computername.name
                     xanz_domain_computer += 1
 
+                    ' The computer is listed as seen first, so that an error below does not let the
+                    ' deleted pass treat it as gone.
+                    xdr2 = dt_domain_computer_tmp.NewRow
+                    xdr2.Item("computername") = computername1
+                    dt_domain_computer_tmp.Rows.Add(xdr2)
+
                     ' db_computer_hinzufügen runs for every computer before the domain_computer
                     ' handling.
                     db_computer_hinzufügen(xsilent, computername1)
@@ -246,13 +252,6 @@ Partial Module Allgemein
                     ' Aktualisieren Computer
 
                     where1 = " computername = '" & Replace(computername1, "'", "''") & "'"
-
-                    ' This row is added only after db_computer_hinzufügen and the first
-                    ' AD_computer_set return. If either throws, the computer is missing from
-                    ' dt_domain_computer_tmp, and the deleted pass treats it as gone.
-                    xdr2 = dt_domain_computer_tmp.NewRow
-                    xdr2.Item("computername") = computername1
-                    dt_domain_computer_tmp.Rows.Add(xdr2)
 
                     If h_db_anz_datensätze("select count(computername) as anz from domain_computer where " & where1) = 0 Then
                         '############

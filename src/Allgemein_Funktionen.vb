@@ -76,7 +76,25 @@ Partial Module Allgemein
     ''' Gespeichertes Kennwort für "Verbinden als" des Computers; "" wenn keines.
     ''' </summary>
     Public Function get_pwd(ByVal xpc As String) As String
-        Return verbinden_als(xpc, "verbinden_als_pwd")
+        Return kennwort_entschlüsseln(verbinden_als(xpc, "verbinden_als_pwd"))
+    End Function
+
+    ''' <summary>
+    ''' Kennwort für die Datenbank: für den angemeldeten Benutzer verschlüsselt (DPAPI), als Base64.
+    ''' </summary>
+    Public Function kennwort_verschlüsseln(ByVal xpwd As String) As String
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(xpwd), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>
+    ''' Gespeichertes Kennwort im Klartext; ein Wert, der nicht verschlüsselt gespeichert wurde, bleibt wie er ist.
+    ''' </summary>
+    Public Function kennwort_entschlüsseln(ByVal xwert As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(xwert), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return xwert
+        End Try
     End Function
 
     Private Function verbinden_als(ByVal xpc As String, ByVal xspalte As String) As String

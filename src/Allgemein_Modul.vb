@@ -18,7 +18,7 @@ Partial Module Allgemein
 
 		Dim y = get_computer()
 		' A single space, not an empty string, means no computer; exit before the form is changed.
-		If y = " " Then Exit Sub
+		If y = " " Then myform.Cursor = Cursors.Default : Exit Sub
 		myformP.Text = "Prozesse auf Computer '" & y & "'"
 
 		Dim winmgmt_username = "", winmgmt_password = ""
@@ -214,6 +214,7 @@ Partial Module Allgemein
 				Do Until objFile.AtEndOfStream = True
 					myform.computer.Items.Add(objFile.ReadLine)
 				Loop
+				objFile.Close()
 			End If
 		End If
 

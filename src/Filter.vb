@@ -30,6 +30,7 @@ Public Class Filter
                 h_remoteinfo.filter_combo_version_fill()
             End If
         Catch ex As Exception
+            MsgBox("Die Versionen konnten nicht ermittelt werden (" & ex.Message & ").", MsgBoxStyle.Critical, "Filter")
         End Try
     End Sub
 
@@ -40,6 +41,7 @@ Public Class Filter
                 h_remoteinfo.filter_combo_version_fill()
             End If
         Catch ex As Exception
+            MsgBox("Die Versionen konnten nicht ermittelt werden (" & ex.Message & ").", MsgBoxStyle.Critical, "Filter")
         End Try
     End Sub
 #End Region '------- Combo box -------------------------------------------------------------------------------

@@ -54,11 +54,11 @@ Partial Public Class Form1
         Dim collItems As Object
         ' The RemoteShutdown privilege is named in the moniker because Reboot and Win32Shutdown on
         ' a remote machine fail without it. The query keeps only the primary OS instance.
-        collItems = GetObject("winmgmts:{(RemoteShutdown)}//" & computer & "/root/cimv2").ExecQuery("select * from Win32_OperatingSystem where Primary=true")
+        collItems = GetObject("winmgmts:{(RemoteShutdown)}!//" & computer & "/root/cimv2").ExecQuery("select * from Win32_OperatingSystem where Primary=true")
 
-        ' Under On Error Resume Next, an unreachable host or a refused connection only sets Err.
-        ' collItems then stays unset, so we must stop here.
-        If Err.Number > 0 Then
+        ' Under On Error Resume Next, an unreachable host or a refused connection only sets Err
+        ' (a COM error has a negative number). collItems then stays unset, so we must stop here.
+        If Err.Number <> 0 Then
             Antwort = MsgBox("PC '" & computer & "' nicht erreichbar", MsgBoxStyle.Critical, "")
             Exit Sub
         End If
@@ -258,9 +258,11 @@ Partial Public Class Form1
         If computer = " " Then Exit Sub
 
         ' A local-style path is mapped to the target's admin share. Example: "D:\Temp" on PC01
-        ' becomes "\\PC01\D$\Temp".
+        ' becomes "\\PC01\D$\Temp". A network path such as "\\PC01\D$\Temp" is used as it is.
         If Mid(copy_folder.Text, 2, 1) = ":" Then
             akt_drive = "\\" & computer & "\" & Mid(copy_folder.Text, 1, 1) & "$" & Mid(copy_folder.Text, 3)
+        Else
+            akt_drive = copy_folder.Text
         End If
         fso = CreateObject("Scripting.FileSystemObject")
         For k = 0 To Files.Items.Count - 1
@@ -386,7 +388,7 @@ Partial Public Class Form1
             ' change.
             dt_computer.AcceptChanges()
         Catch ex As Exception
-
+            MsgBox("Fehler beim Speichern der Bemerkung! (" & ex.Message & ")", MsgBoxStyle.Critical, "")
         End Try
 
 

@@ -328,6 +328,7 @@ Partial Class Form1
         Me.pwd.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.pwd.Location = New System.Drawing.Point(150, 31)
         Me.pwd.Name = "pwd"
+        Me.pwd.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.pwd.Size = New System.Drawing.Size(89, 21)
         Me.pwd.TabIndex = 41
         '

@@ -51,6 +51,8 @@ Module statusmail
         'lese letzte Statusmail
 
         Dim y As DateTime = h_get_db_wert_date("select letztes_Statusmail from einstellungen")
+        ' The report covers what changed up to now; this time is stored after the send.
+        Dim v_beginn As DateTime = Now()
 
         ' A stored time more than three years back is treated as unusable. The window falls back
         ' to the last eight days, so a run made now covers changes since now minus eight days.
@@ -318,7 +320,7 @@ Module statusmail
                 Next
                 xListe = Left(xListe, Len(xListe) - 2)
 
-                v_body = v_body & "<span class =""4"">Gelöscht: " & xListe & "</span><br>"
+                v_body = v_body & "<span class =""8"">Gelöscht: " & xListe & "</span><br>"
 
                 v_Änderungen = True
 
@@ -1141,9 +1143,9 @@ Module statusmail
         ' from the report.
         If send_mail("", "", "", "", v_subject, True, v_body, v_Änderungen) Then
             xtext = ""
-            ' The stored value is the time after sending, not the time the report started. The
-            ' next run's "since" window therefore begins here.
-            h_db_execute_sql(xtext, "update einstellungen set letztes_Statusmail = " & h_sql_datum(Now(), v_db_typ))
+            ' The stored value is the time the report started, so a change made while it was built
+            ' or sent falls into the next run's "since" window.
+            h_db_execute_sql(xtext, "update einstellungen set letztes_Statusmail = " & h_sql_datum(v_beginn, v_db_typ))
         End If
 
 

@@ -68,17 +68,17 @@ Public Class Uhrzeit
                 MsgBox("Das neue Datum konnte nicht ermittelt werden (Monat > 12).", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             End If
-            If CInt(a_datestring(1)) = 0 Then
+            If CInt(a_datestring(1)) < 1 Then
                 MsgBox("Das neue Datum konnte nicht ermittelt werden (Monat < 1).", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             Else
                 strDate &= CInt(a_datestring(1)).ToString.PadLeft(2, "0"c)
             End If
-            If CInt(a_datestring(0)) > 31 Then
-                MsgBox("Das neue Datum konnte nicht ermittelt werden (Tag > 31).", MsgBoxStyle.Critical, cstrTitle)
+            If CInt(a_datestring(0)) > Date.DaysInMonth(CInt(a_datestring(2)), CInt(a_datestring(1))) Then
+                MsgBox("Das neue Datum konnte nicht ermittelt werden (Tag > " & Date.DaysInMonth(CInt(a_datestring(2)), CInt(a_datestring(1))) & ").", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             End If
-            If CInt(a_datestring(0)) = 0 Then
+            If CInt(a_datestring(0)) < 1 Then
                 MsgBox("Das neue Datum konnte nicht ermittelt werden (Tag < 1).", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             Else
@@ -98,20 +98,20 @@ Public Class Uhrzeit
                 End If
             Next
             ' Stunden
-            If CInt(a_timestring(0)) > 23 Then
-                MsgBox("Die neue Uhrzeit konnte nicht ermittelt werden (Stunde > 23).", MsgBoxStyle.Critical, cstrTitle)
+            If CInt(a_timestring(0)) > 23 Or CInt(a_timestring(0)) < 0 Then
+                MsgBox("Die neue Uhrzeit konnte nicht ermittelt werden (Stunde nicht 0 bis 23).", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             Else
                 strDate &= CInt(a_timestring(0)).ToString.PadLeft(2, "0"c)
             End If
-            If CInt(a_timestring(1)) > 60 Then
-                MsgBox("Die neue Uhrzeit konnte nicht ermittelt werden (Minuten > 60).", MsgBoxStyle.Critical, cstrTitle)
+            If CInt(a_timestring(1)) > 59 Or CInt(a_timestring(1)) < 0 Then
+                MsgBox("Die neue Uhrzeit konnte nicht ermittelt werden (Minuten nicht 0 bis 59).", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             Else
                 strDate &= CInt(a_timestring(1)).ToString.PadLeft(2, "0"c)
             End If
-            If CInt(a_timestring(2)) > 60 Then
-                MsgBox("Die neue Uhrzeit konnte nicht ermittelt werden (Sekunden > 60).", MsgBoxStyle.Critical, cstrTitle)
+            If CInt(a_timestring(2)) > 59 Or CInt(a_timestring(2)) < 0 Then
+                MsgBox("Die neue Uhrzeit konnte nicht ermittelt werden (Sekunden nicht 0 bis 59).", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             Else
                 strDate &= CInt(a_timestring(2)).ToString.PadLeft(2, "0"c)
@@ -131,13 +131,19 @@ Public Class Uhrzeit
         strDate &= Math.Abs(Zeitzone.Value * 60).ToString.PadLeft(3, "0"c)
 
         Dim wmiService As Object
+        ' An unreachable computer or a refused access only sets Err, which is reported below.
+        On Error Resume Next
         ' The Systemtime privilege in the moniker is needed, or SetDateTime on the remote computer
         ' is refused.
-        wmiService = GetObject("winmgmts:{(Systemtime)}\\" & s & "\root\cimv2")
-        ' SetDateTime is called on every Win32_OperatingSystem instance returned.
-        For Each objItem In wmiService.ExecQuery("Select * From Win32_OperatingSystem")
-            objItem.SetDateTime(strDate)
-        Next
+        wmiService = GetObject("winmgmts:{(Systemtime)}!\\" & s & "\root\cimv2")
+        ' SetDateTime is called on every Win32_OperatingSystem instance returned; a return code
+        ' other than 0 is the computer's refusal. Without a connection Err keeps its cause.
+        If Err.Number = 0 Then
+            For Each objItem In wmiService.ExecQuery("Select * From Win32_OperatingSystem")
+                Dim xergebnis As Object = objItem.SetDateTime(strDate)
+                If xergebnis <> 0 Then Err.Raise(vbObjectError + 1, , "Rückgabewert " & xergebnis)
+            Next
+        End If
 
         If Err.Number <> 0 Then
             MsgBox("Die Uhrzeit konnte nicht gesetzt werden (" & Err.Description & ").", MsgBoxStyle.Critical, cstrTitle)

@@ -1355,13 +1355,6 @@ version_38:
                     Application.DoEvents()
                     Exit Function
                 End If
-                h_db_execute_sql(ergebnis, sql, False)
-                If ergebnis <> "" Then
-                    MsgBox("Fehler beim Update (" & sql & "): " & ergebnis, MsgBoxStyle.Critical, "Fehler bei Update")
-                    Application.Exit()
-                    Application.DoEvents()
-                    Exit Function
-                End If
 
                 ' This line is reached only after CREATE TABLE and all the inserts above have
                 ' succeeded. After a failure, the next start begins this step again at CREATE
@@ -1505,7 +1498,7 @@ version_43:
                     Application.DoEvents()
                     Exit Function
                 End If
-                sql = "insert into psexec (bez,command) values ('nbtstat','Nbtstat –n')"
+                sql = "insert into psexec (bez,command) values ('nbtstat','Nbtstat -n')"
                 h_db_execute_sql(ergebnis, sql, False)
                 If ergebnis <> "" Then
                     MsgBox("Fehler beim Update (" & sql & "): " & ergebnis, MsgBoxStyle.Critical, "Fehler bei Update")

@@ -184,6 +184,7 @@ Module db
         Application.DoEvents()
         If Err.Number > 0 Then
             If Err.Description <> "Typenkonflikt" Then
+                If Not xsilent Then MsgBox(Err.Description, MsgBoxStyle.Critical, "Filter")
             End If
         Else
             If vanz = 1 Then
@@ -221,7 +222,7 @@ Module db
             Else
                 myform.RadioButton2.Checked = True
                 If Not IsDBNull(dv_computer(0)("verbinden_als_pwd")) Then
-                    myform.pwd.Text = dv_computer(0)("verbinden_als_pwd")
+                    myform.pwd.Text = kennwort_entschlüsseln(dv_computer(0)("verbinden_als_pwd"))
                 End If
                 myform.user.Text = dv_computer(0)("verbinden_als_user")
             End If
@@ -577,11 +578,16 @@ Module db
                 If vuser = "" Then
                     h_db_execute_sql(vnothing, "Update computer set verbinden_als_user = null, verbinden_als_pwd = null where computer = '" & sql_maskieren(vpc) & "'", False)
                 Else
-                    h_db_execute_sql(vnothing, "Update computer set verbinden_als_user = '" & sql_maskieren(vuser) & "',verbinden_als_pwd = '" & sql_maskieren(vpwd) & "'  where computer = '" & sql_maskieren(vpc) & "'", False)
+                    h_db_execute_sql(vnothing, "Update computer set verbinden_als_user = '" & sql_maskieren(vuser) & "',verbinden_als_pwd = '" & sql_maskieren(kennwort_verschlüsseln(vpwd)) & "'  where computer = '" & sql_maskieren(vpc) & "'", False)
                 End If
             Catch ex As Exception
 
             End Try
+            ' h_db_execute_sql reports a failure through vnothing; the table then keeps the stored values.
+            If vnothing <> "" Then
+                MsgBox("Fehler beim Speichern von 'Verbinden als'! (" & vnothing & ")", MsgBoxStyle.Critical, "")
+                Exit Sub
+            End If
             Try
                 Dim vdv As New DataView
                 vdv.Table = dt_computer
@@ -592,7 +598,7 @@ Module db
                         vdv.Item(0)("verbinden_als_pwd") = ""
                     Else
                         vdv.Item(0)("verbinden_als_user") = vuser
-                        vdv.Item(0)("verbinden_als_pwd") = vpwd
+                        vdv.Item(0)("verbinden_als_pwd") = kennwort_verschlüsseln(vpwd)
                     End If
                 End If
                 dt_computer.AcceptChanges()
@@ -745,7 +751,10 @@ Module db
         mycmd.Parameters.AddWithValue("?", xpc)
         Dim mydr As OleDbDataReader = mycmd.ExecuteReader()
         vNew_pc = False
-        If Not mydr.HasRows Then
+        ' The reader is closed before the insert, which needs the connection.
+        Dim vvorhanden As Boolean = mydr.HasRows
+        mydr.Close()
+        If Not vvorhanden Then
             vsql = "insert into computer (computer) values (?)"
             Dim myinsert As New OleDbCommand(vsql, v_db)
             myinsert.Parameters.AddWithValue("?", xpc)

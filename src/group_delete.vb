@@ -79,11 +79,14 @@ Public Class group_delete
         If InStr(server, ".") > 0 Then server = Strings.Left(server, InStr(server, "."))
         Dim strUsername_pure = strUsername
         ' Only the account name is matched against members, case-insensitively. For example,
-        ' "DOM\jdoe" becomes "jdoe", so a member "jdoe" from any domain counts.
+        ' "DOM\jdoe" becomes "jdoe", so a member "jdoe" from any domain counts. The member's
+        ' ADsPath (WinNT://domain or computer/name) names it for the removal.
+        Dim strUser_pfad As String = ""
         If InStr(strUsername, "\") > 0 Then strUsername_pure = Mid(strUsername, InStr(strUsername, "\") + 1)
         For Each wsh_meb_iter In wsh_group.Members()
             If LCase(strUsername_pure) = LCase(wsh_meb_iter.Name) Then
                 strUser_ex = True
+                strUser_pfad = wsh_meb_iter.ADsPath
             End If
         Next
         If strUser_ex = False Then
@@ -92,7 +95,7 @@ Public Class group_delete
             Exit Sub
         Else
             Try
-                wsh_group.Remove("WinNT://" & strUsername_pure)
+                wsh_group.Remove(strUser_pfad)
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
                 MsgBox("Beim Entfernen des Benutzers '" & strUsername & "' ist ein Fehler aufgetreten (" & Err.Description & ").", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)

@@ -147,6 +147,7 @@ Module h_db
             h_db_close()
         Catch ex As Exception
             MsgBox("Fehler beim Ausführen der SQL-Anweisung '" & xsql & "':  " & Err.Description, MsgBoxStyle.Critical, "Function: h_get_db_wert_date")
+            h_db_close()
         End Try
         '-------------------------
     End Function
@@ -275,6 +276,7 @@ Module h_db
             h_db_execute_sql = -1
             errdescription = Err.Description
             h_sql_fehler(xsql, Err.Description)
+            If xopen = False Then h_db_close()
         End Try
         '---------------------
     End Function
@@ -325,12 +327,13 @@ Module h_db
         v_db.ConnectionString = xstring
         '-------------------------------
         Try
+            ' h_db_open reports its own errors without raising them, so the state tells.
             h_db_open()
+            db_connect = (v_db.State = ConnectionState.Open)
         Catch ex As Exception
             db_connect = False
         Finally
             '------------------------
-            db_connect = True
             ' The window caption shows the server or file currently connected to.
             myform.Text = "Remote Info (" & v_db.DataSource & ")"
             '------------------------

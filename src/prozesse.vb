@@ -7,7 +7,7 @@ Public Class prozesse
     If suchen.Text = "" Then
       prozesse_anzeigen_01(" ")
     Else
-      prozesse_anzeigen_01(" WHERE name like '%" & suchen.Text & "%'")
+      prozesse_anzeigen_01(" WHERE name like '%" & Replace(Replace(suchen.Text, "\", "\\"), "'", "\'") & "%'")
     End If
 
   End Sub
@@ -19,14 +19,14 @@ Public Class prozesse
     If suchen.Text = "" Then
       prozesse_anzeigen_01(" ")
     Else
-      prozesse_anzeigen_01(" WHERE name like '%" & suchen.Text & "%'")
+      prozesse_anzeigen_01(" WHERE name like '%" & Replace(Replace(suchen.Text, "\", "\\"), "'", "\'") & "%'")
     End If
 
   End Sub
 
   Private Sub prozessliste_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles prozessliste.DoubleClick
-    ' From here on, any failing line is skipped and execution goes on with the next one.
-    On Error Resume Next
+    ' From here on, a failing line (no row to read, a failing WMI query or call) ends with a message.
+    On Error GoTo fehler
     Dim hco As Object, rc As Object, id As Integer, prozessname As String
     rc = prozessliste.CurrentCell
     ' Column 0 must hold the process ID and column 2 the name.
@@ -118,10 +118,12 @@ Public Class prozesse
     If suchen.Text = "" Then
       prozesse_anzeigen_01(" ")
     Else
-      prozesse_anzeigen_01(" WHERE name like '%" & suchen.Text & "%'")
+      prozesse_anzeigen_01(" WHERE name like '%" & Replace(Replace(suchen.Text, "\", "\\"), "'", "\'") & "%'")
     End If
+    Exit Sub
 
-
+fehler:
+    MsgBox("Der Prozess konnte nicht beendet werden (" & Err.Description & ").", vbCritical, "Prozess beenden")
   End Sub
 
 End Class

@@ -250,12 +250,13 @@ Public Class AdsiObjekt
         Hosts.Protokoll("ADSI " & PC & ": " & E.@name & ".Add " & xname)
     End Sub
 
-    ' Remove("WinNT://name") removes the member of that name, with or without its "DOMAIN\".
+    ' Remove("WinNT://domain/name" or "WinNT://PC/name") removes the member of that ADsPath, DOMAIN\name or a local account.
     Private Sub Entfernen(ByVal xpfad As String)
-        Dim xname As String = Replace(Mid(xpfad, 9), "/", "\")
+        Dim xteile() As String = Mid(xpfad, 9).Split("/"c)
+        If xteile.Length <> 2 Then Throw Adsi.Fehler("Der Netzwerkpfad wurde nicht gefunden (" & xpfad & ").", &H80070035)
+        Dim xname As String = If(Adsi.IstDomain(xteile(0)), Netbios & "\" & xteile(1), If(String.Equals(xteile(0), PC, StringComparison.OrdinalIgnoreCase), xteile(1), ""))
         For Each m As XElement In E.Elements("member")
-            If String.Equals(m.@name, xname, StringComparison.OrdinalIgnoreCase) OrElse
-               String.Equals(Mid(m.@name, InStr(m.@name, "\") + 1), xname, StringComparison.OrdinalIgnoreCase) Then
+            If String.Equals(m.@name, xname, StringComparison.OrdinalIgnoreCase) Then
                 m.Remove()
                 Hosts.Protokoll("ADSI " & PC & ": " & E.@name & ".Remove " & m.@name)
                 Return

@@ -160,6 +160,10 @@ Namespace Global.System.Data.OleDb
             Return Tabelle.Rows(zeile)(i)
         End Function
 
+        ' The rows were read at ExecuteReader, so closing holds nothing more.
+        Public Sub Close()
+        End Sub
+
         Default Public ReadOnly Property Item(ByVal i As Integer) As Object
             Get
                 Return GetValue(i)

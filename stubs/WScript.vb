@@ -72,4 +72,8 @@ Public Class TextStream
     Public Function ReadLine() As String
         Return leser.ReadLine()
     End Function
+
+    Public Sub Close()
+        leser.Close()
+    End Sub
 End Class

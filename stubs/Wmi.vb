@@ -14,10 +14,11 @@ Imports System.Xml.Linq
 Friend Module Wmi
 
     ''' <summary>
-    ''' winmgmts:[{...}][!][\\host or //host][\namespace][:Class]; no host = this machine.
+    ''' winmgmts:[{...}!][\\host or //host][\namespace][:Class]; no host = this machine; after the security
+    ''' settings "!" separates the path.
     ''' </summary>
     Function Moniker(ByVal xpfad As String) As Object
-        Dim m As Match = Regex.Match(xpfad, "^winmgmts:(\{[^}]*\})?!?(?:[\\/]{2}([^\\/:]+))?([\\/][^:]*)?(?::(\w+))?$", RegexOptions.IgnoreCase)
+        Dim m As Match = Regex.Match(xpfad, "^winmgmts:(?:(\{[^}]*\})(?:!|$))?(?:[\\/]{2}([^\\/:]+))?([\\/][^:]*)?(?::(\w+))?$", RegexOptions.IgnoreCase)
         If Not m.Success Then Throw New COMException("Ungültige Syntax", &H800401E4)
         Dim dienst As WmiDienst = Verbinden(If(m.Groups(2).Success, m.Groups(2).Value, "."), "", "")
         If m.Groups(4).Success Then Return dienst.Get(m.Groups(4).Value)
