@@ -14,7 +14,7 @@ Module Update
         ' This must equal the version written by the last step in update_tables. If a step is
         ' added without raising this number, the step never runs. If the number is raised without
         ' a matching step, every start ends in Case Else.
-        ist_version = 44
+        ist_version = 45
 
         ' A database written by a newer build is left untouched; there are no steps that lower the
         ' version.
@@ -35,7 +35,7 @@ Module Update
 
 
     ''' <summary>
-    ''' Upgrades the schema from xversion to 44. Each Case is one step from version N to N+1: it
+    ''' Upgrades the schema from xversion to 45. Each Case is one step from version N to N+1: it
     ''' runs its statements, writes N+1 into einstellungen.Version, and jumps into the next Case.
     ''' Later steps rely on earlier ones. For example, step 22 alters computer_pnp, which step 10
     ''' creates, and step 25 alters computer_outlook from step 24. For that reason, existing steps
@@ -50,7 +50,7 @@ Module Update
         Dim sql As String
         ' Select Case only picks the step where the upgrade starts. Select Case never falls
         ' through by itself. The GoTo at the end of each Case jumps to the next step's label, so a
-        ' database at version 5 runs steps 5, 6, 7 and so on up to 43, in that order.
+        ' database at version 5 runs steps 5, 6, 7 and so on up to 44, in that order.
         Select Case xversion
             Case 1
                 sql = "ALTER TABLE computer_drucker ADD COLUMN IP_Adress VARCHAR(100)"
@@ -1546,10 +1546,6 @@ version_43:
                     Application.DoEvents()
                     Exit Function
                 End If
-                ' This is the last step, and it writes the value that must equal ist_version. A
-                ' new step goes after this block as Case 44 with the label version_44. It also
-                ' needs GoTo version_44 after this check, and ist_version must be raised to 45.
-                ' Without that GoTo, control leaves the Select here and the function ends.
                 sql = "UPDATE einstellungen SET einstellungen.Version = 44"
                 h_db_execute_sql(ergebnis, sql, False)
                 If ergebnis <> "" Then
@@ -1558,8 +1554,33 @@ version_43:
                     Application.DoEvents()
                     Exit Function
                 End If
+                GoTo version_44
+            Case 44
+version_44:
+                ' The password of "Verbinden als" is stored encrypted, which takes more than 100
+                ' characters.
+                sql = "ALTER TABLE computer ALTER COLUMN verbinden_als_pwd MEMO"
+                h_db_execute_sql(ergebnis, sql, False)
+                If ergebnis <> "" Then
+                    MsgBox("Fehler beim Update (" & sql & "): " & ergebnis, MsgBoxStyle.Critical, "Fehler bei Update")
+                    Application.Exit()
+                    Application.DoEvents()
+                    Exit Function
+                End If
+                ' This is the last step, and it writes the value that must equal ist_version. A
+                ' new step goes after this block as Case 45 with the label version_45. It also
+                ' needs GoTo version_45 after this check, and ist_version must be raised to 46.
+                ' Without that GoTo, control leaves the Select here and the function ends.
+                sql = "UPDATE einstellungen SET einstellungen.Version = 45"
+                h_db_execute_sql(ergebnis, sql, False)
+                If ergebnis <> "" Then
+                    MsgBox("Fehler beim Update (" & sql & "): " & ergebnis, MsgBoxStyle.Critical, "Fehler bei Update")
+                    Application.Exit()
+                    Application.DoEvents()
+                    Exit Function
+                End If
 
-            ' This is reached for any start version outside 1 to 43. Called from update_prüfen,
+            ' This is reached for any start version outside 1 to 44. Called from update_prüfen,
             ' that means a stored value below 1. Nothing in the database is changed on this path.
             Case Else
 

@@ -125,9 +125,10 @@ Namespace Global.System.Data.OleDb
                 Using r As SqliteDataReader = c.ExecuteReader()
                     Dim dt As New DataTable
                     dt.Load(r)
-                    ' As in Jet's adapter, the table takes no NOT NULL from the schema (the BIT columns).
+                    ' As in Jet's adapter, the table takes no NOT NULL (the BIT columns) and no length from the schema.
                     For Each spalte As DataColumn In dt.Columns
                         spalte.AllowDBNull = True
+                        spalte.MaxLength = -1
                     Next
                     Return New OleDbDataReader(dt)
                 End Using

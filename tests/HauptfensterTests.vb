@@ -169,12 +169,17 @@ Public Class HauptfensterTests
         If IO.File.Exists(ziel) Then IO.File.Delete(ziel)
         Im_Programm(Sub()
                         Computer_einlesen("PC01")
-                        Antworten("OK", "OK")
+                        Antworten("OK", "OK", "OK")
                         Klicken(myform.Button12)
                         myform.Files.Items.Add(quelle)
                         myform.copy_folder.Text = "D:\Temp"
                         Klicken(myform.Button12)
-                        Assert.Equal({"Es wurden keine Dateien gewählt!", "1 Datei wurde kopiert"}, Meldungen)
+                        Assert.True(IO.File.Exists(ziel))
+                        ' ein Netzwerkpfad als Zielordner
+                        IO.File.Delete(ziel)
+                        myform.copy_folder.Text = "\\PC01\D$\Temp"
+                        Klicken(myform.Button12)
+                        Assert.Equal({"Es wurden keine Dateien gewählt!", "1 Datei wurde kopiert", "1 Datei wurde kopiert"}, Meldungen)
                         Assert.True(IO.File.Exists(ziel))
                     End Sub)
     End Sub

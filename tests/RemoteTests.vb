@@ -69,14 +69,19 @@ Public Class RemoteTests
                                                     ' ein Klick in die kürzere Liste
                                                     Try
                                                         Tabelle_klicken(f.prozessliste, 0, 0)
+                                                        ' ein Doppelklick in die Liste ohne Treffer fragt nach keinem Prozess, er meldet den Fehler
+                                                        f.suchen.Text = "gibtesnicht"
+                                                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {EventArgs.Empty})
                                                     Finally
                                                         f.Close()
                                                     End Try
                                                 End Sub)
-                        Antworten("Yes", "OK")
+                        Antworten("Yes", "OK", "OK")
                         myform.Button1.PerformClick()
+                        Schritte_abwarten()
                         Assert.Equal(2, zeilen)
                         Assert.Contains("'notepad.exe' (ID: 6020) auf Computer 'PC01' beenden?", Meldungen(0))
+                        Assert.StartsWith("Der Prozess konnte nicht beendet werden (", Meldungen(2))
                         Assert.DoesNotContain("notepad.exe", Wmi_werte("PC01", "select * from Win32_Process", "Name"))
                     End Sub)
     End Sub
@@ -122,6 +127,24 @@ Public Class RemoteTests
                         Assert.Equal(Format(Now, "dd.MM.yyyy"), Right(angezeigt, 10))
                         Assert.Equal("Die Uhrzeit wurde gesetzt.", Meldungen(1))
                         Assert.Equal({"2025"}, Wmi_werte("PC01", "select * from Win32_LocalTime", "Year"))
+                        ' PC02 lässt WMI nur mit "Verbinden als" zu, das Setzen ohne wird als Fehler gemeldet
+                        db_computer_hinzufügen(False, "PC02")
+                        db_sql_computer_recordsource(True, True)
+                        myform.computer_select("PC02")
+                        myform.RadioButton2.Checked = True
+                        myform.user.Text = "TEST\verwalter"
+                        myform.pwd.Text = "Geheim1"
+                        Im_Fenster(Of Uhrzeit)(Sub(f)
+                                                   Try
+                                                       f.Button1.PerformClick()
+                                                   Finally
+                                                       f.Close()
+                                                   End Try
+                                               End Sub)
+                        Antworten("Yes", "OK")
+                        myform.UhrzeitToolStripMenuItem.PerformClick()
+                        Schritte_abwarten()
+                        Assert.Equal("Die Uhrzeit konnte nicht gesetzt werden (Zugriff verweigert).", Meldungen(3))
                     End Sub)
     End Sub
 
@@ -229,6 +252,11 @@ Public Class RemoteTests
                         Computer_einlesen("PC02")
                         Assert.Equal("Microsoft Windows 7 Professional", Wert("select Betriebsystem from computer where computer = 'PC02'"))
                         Assert.Equal("TEST\verwalter", Wert("select verbinden_als_user from computer where computer = 'PC02'"))
+                        ' das Kennwort steht verschlüsselt in der Datenbank, die Auswahl zeigt es wieder
+                        Assert.NotEqual("Geheim1", Wert("select verbinden_als_pwd from computer where computer = 'PC02'"))
+                        myform.pwd.Text = ""
+                        myform.computer_select("PC02")
+                        Assert.Equal("Geheim1", myform.pwd.Text)
                     End Sub)
     End Sub
 

@@ -4,7 +4,7 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub Aktualisierung_bringt_Datenbank_von_Version_1_auf_44()
+    Public Sub Aktualisierung_bringt_Datenbank_von_Version_1_auf_45()
         Ausführen(Sub()
                       Datenbank_neu(False)
                       Assert.Equal(1.0, h_get_db_wert_double("select version from einstellungen"))
@@ -12,10 +12,16 @@ Public Class StartTests
                       Update.update_prüfen()
                       ' Ja/Nein-Spalten sind wie in Jet nie Null
                       Assert.Equal(False, Wert("select AD_Accountdisabled from computer"))
-                      Assert.Equal(44L, Wert("select version from einstellungen"))
+                      Assert.Equal(45L, Wert("select version from einstellungen"))
                       Assert.Equal(10L, Wert("select count(*) from psexec"))
                       Assert.Equal(0L, Wert("select count(*) from pragma_table_info('domain_user') where name = 'accountlockout'"))
                       Assert.Equal(1L, Wert("select count(*) from pragma_table_info('computer') where name = 'Speculative_execution_HyperV'"))
+                      ' eine Datenbank, die es nicht gibt, gilt nicht als verbunden
+                      v_db_name = IO.Path.Combine(IO.Path.GetTempPath(), "fehlt", "remoteinfo.mdb")
+                      Antworten("OK")
+                      Assert.False(h_db.db_connect(1, "", ""))
+                      Schritte_abwarten()
+                      Assert.StartsWith("Auf die Datenbank kann nicht zugegriffen werden (", Meldungen(0))
                   End Sub)
     End Sub
 
@@ -27,7 +33,7 @@ Public Class StartTests
                             liste.Add(i.Text & "/" & i.SubItems(1).Text)
                         Next
                         Assert.Equal("2", myform.computer_anzahl.Text)
-                        Assert.Equal(44.0, h_get_db_wert_double("select version from einstellungen"))
+                        Assert.Equal(45.0, h_get_db_wert_double("select version from einstellungen"))
                     End Sub,
                     Sub()
                         h_db_execute_sql("", "insert into computer (computer, Betriebsystem) values ('PC02', 'Windows 7')")
