@@ -76,7 +76,12 @@ Public Class RemoteTests
                                                         f.Close()
                                                     End Try
                                                 End Sub)
-                        Antworten("Yes", "OK", "OK")
+                        Antworten("Yes", "OK")
+                        ' die Meldung zum Doppelklick in die leere Liste wird geschlossen, welche Schaltflächen sie auch hat
+                        Im_Fenster(Of Form)(Sub(m)
+                                                Meldungen.Add(CStr(m.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m)))
+                                                m.Close()
+                                            End Sub, "MessageBoxForm")
                         myform.Button1.PerformClick()
                         Schritte_abwarten()
                         Assert.Equal(2, zeilen)
