@@ -132,24 +132,23 @@ Public Class RemoteTests
                         Assert.Equal(Format(Now, "dd.MM.yyyy"), Right(angezeigt, 10))
                         Assert.Equal("Die Uhrzeit wurde gesetzt.", Meldungen(1))
                         Assert.Equal({"2025"}, Wmi_werte("PC01", "select * from Win32_LocalTime", "Year"))
-                        ' PC02 lässt WMI nur mit "Verbinden als" zu, das Setzen ohne wird als Fehler gemeldet
-                        db_computer_hinzufügen(False, "PC02")
-                        db_sql_computer_recordsource(True, True)
-                        myform.computer_select("PC02")
-                        myform.RadioButton2.Checked = True
-                        myform.user.Text = "TEST\verwalter"
-                        myform.pwd.Text = "Geheim1"
+                        ' PC01 ist nicht mehr erreichbar, während das Fenster offen ist: das Setzen meldet den Fehler
+                        Dim hosts As String = Environment.GetEnvironmentVariable("REMOTEINFO_HOSTS")
+                        Dim geladen As IDictionary = GetType(Form1).Assembly.GetType("RemoteInfo.Hosts").GetField("geladen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
                         Im_Fenster(Of Uhrzeit)(Sub(f)
+                                                   Environment.SetEnvironmentVariable("REMOTEINFO_HOSTS", IO.Path.Combine(hosts, "fehlt"))
+                                                   geladen.Clear()
                                                    Try
                                                        f.Button1.PerformClick()
                                                    Finally
+                                                       Environment.SetEnvironmentVariable("REMOTEINFO_HOSTS", hosts)
                                                        f.Close()
                                                    End Try
                                                End Sub)
                         Antworten("Yes", "OK")
                         myform.UhrzeitToolStripMenuItem.PerformClick()
                         Schritte_abwarten()
-                        Assert.Equal("Die Uhrzeit konnte nicht gesetzt werden (Zugriff verweigert).", Meldungen(3))
+                        Assert.StartsWith("Die Uhrzeit konnte nicht gesetzt werden (Der RPC-Server", Meldungen(3))
                     End Sub)
     End Sub
 
