@@ -148,6 +148,9 @@ Partial Module Allgemein
 
 		' Mono's DataGrid keeps the selected rows of the old table; in a shorter one the next click then fails.
 		tabellen_lösen(myformP)
+		' Mono's DataGrid edits the current cell when it gets the focus, also in an empty list that allows new
+		' rows, and fails there (a click into the list after a search without match); the list adds no rows.
+		DT.DefaultView.AllowNew = False
 		myformP.prozessliste.DataSource = DT
 
 		myformP.prozessliste.ReadOnly = True

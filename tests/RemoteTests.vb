@@ -69,8 +69,9 @@ Public Class RemoteTests
                                                     ' ein Klick in die kürzere Liste
                                                     Try
                                                         Tabelle_klicken(f.prozessliste, 0, 0)
-                                                        ' ein Doppelklick in die Liste ohne Treffer fragt nach keinem Prozess, er meldet den Fehler
+                                                        ' ein Klick in die Liste ohne Treffer (sie bekommt den Fokus), ein Doppelklick fragt nach keinem Prozess, er meldet den Fehler
                                                         f.suchen.Text = "gibtesnicht"
+                                                        GetType(DataGrid).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {EventArgs.Empty})
                                                         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.prozessliste, {EventArgs.Empty})
                                                     Finally
                                                         f.Close()
