@@ -117,6 +117,7 @@ Module h_db
             ' On failure the function returns Nothing. errdescription is not cleared on success,
             ' so callers should reset it before the call.
             errdescription = Err.Description
+            If xopen = False Then h_db_close()
         End Try
         '----------------------
     End Function

@@ -124,12 +124,16 @@ Namespace Global.System.Data.OleDb
             Using c As SqliteCommand = Befehl()
                 Using r As SqliteDataReader = c.ExecuteReader()
                     Dim dt As New DataTable
+                    ' As in Jet's adapter, the table takes no NOT NULL (the BIT columns) and no length from the schema:
+                    ' it is loaded without checking them (a longer text than its column declares), then they are dropped.
+                    Dim ds As New DataSet With {.EnforceConstraints = False}
+                    ds.Tables.Add(dt)
                     dt.Load(r)
-                    ' As in Jet's adapter, the table takes no NOT NULL (the BIT columns) and no length from the schema.
                     For Each spalte As DataColumn In dt.Columns
                         spalte.AllowDBNull = True
                         spalte.MaxLength = -1
                     Next
+                    ds.Tables.Remove(dt)
                     Return New OleDbDataReader(dt)
                 End Using
             End Using

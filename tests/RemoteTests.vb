@@ -257,8 +257,10 @@ Public Class RemoteTests
                         Computer_einlesen("PC02")
                         Assert.Equal("Microsoft Windows 7 Professional", Wert("select Betriebsystem from computer where computer = 'PC02'"))
                         Assert.Equal("TEST\verwalter", Wert("select verbinden_als_user from computer where computer = 'PC02'"))
-                        ' das Kennwort steht verschlüsselt in der Datenbank, die Auswahl zeigt es wieder
+                        ' das Kennwort steht verschlüsselt in der Datenbank (länger als die Spalte der Version 1); die Zeile lässt sich
+                        ' laden, wie beim nächsten Start, und die Auswahl zeigt das Kennwort
                         Assert.NotEqual("Geheim1", Wert("select verbinden_als_pwd from computer where computer = 'PC02'"))
+                        Assert.Equal(1, h_db_dt("", "select * from computer where computer = 'PC02'").Rows.Count)
                         myform.pwd.Text = ""
                         myform.computer_select("PC02")
                         Assert.Equal("Geheim1", myform.pwd.Text)
