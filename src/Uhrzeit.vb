@@ -74,8 +74,9 @@ Public Class Uhrzeit
             Else
                 strDate &= CInt(a_datestring(1)).ToString.PadLeft(2, "0"c)
             End If
-            If CInt(a_datestring(0)) > Date.DaysInMonth(CInt(a_datestring(2)), CInt(a_datestring(1))) Then
-                MsgBox("Das neue Datum konnte nicht ermittelt werden (Tag > " & Date.DaysInMonth(CInt(a_datestring(2)), CInt(a_datestring(1))) & ").", MsgBoxStyle.Critical, cstrTitle)
+            Dim xtage As Integer = Date.DaysInMonth(CInt(a_datestring(2)), CInt(a_datestring(1)))
+            If CInt(a_datestring(0)) > xtage Then
+                MsgBox("Das neue Datum konnte nicht ermittelt werden (Tag > " & xtage & ").", MsgBoxStyle.Critical, cstrTitle)
                 Exit Sub
             End If
             If CInt(a_datestring(0)) < 1 Then

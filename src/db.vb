@@ -574,11 +574,12 @@ Module db
                 End If
             End If
             Dim vnothing As String = ""
+            Dim vpwd_verschlüsselt As String = kennwort_verschlüsseln(vpwd)
             Try
                 If vuser = "" Then
                     h_db_execute_sql(vnothing, "Update computer set verbinden_als_user = null, verbinden_als_pwd = null where computer = '" & sql_maskieren(vpc) & "'", False)
                 Else
-                    h_db_execute_sql(vnothing, "Update computer set verbinden_als_user = '" & sql_maskieren(vuser) & "',verbinden_als_pwd = '" & sql_maskieren(kennwort_verschlüsseln(vpwd)) & "'  where computer = '" & sql_maskieren(vpc) & "'", False)
+                    h_db_execute_sql(vnothing, "Update computer set verbinden_als_user = '" & sql_maskieren(vuser) & "',verbinden_als_pwd = '" & sql_maskieren(vpwd_verschlüsselt) & "'  where computer = '" & sql_maskieren(vpc) & "'", False)
                 End If
             Catch ex As Exception
 
@@ -598,7 +599,7 @@ Module db
                         vdv.Item(0)("verbinden_als_pwd") = ""
                     Else
                         vdv.Item(0)("verbinden_als_user") = vuser
-                        vdv.Item(0)("verbinden_als_pwd") = kennwort_verschlüsseln(vpwd)
+                        vdv.Item(0)("verbinden_als_pwd") = vpwd_verschlüsselt
                     End If
                 End If
                 dt_computer.AcceptChanges()

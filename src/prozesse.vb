@@ -7,10 +7,17 @@ Public Class prozesse
     If suchen.Text = "" Then
       prozesse_anzeigen_01(" ")
     Else
-      prozesse_anzeigen_01(" WHERE name like '%" & Replace(Replace(suchen.Text, "\", "\\"), "'", "\'") & "%'")
+      prozesse_anzeigen_01(" WHERE name like '%" & suchtext() & "%'")
     End If
 
   End Sub
+
+  ''' <summary>
+  ''' The search text as a WQL string literal's content: backslash and quote escaped, as in service_state.
+  ''' </summary>
+  Private Function suchtext() As String
+    Return Replace(Replace(suchen.Text, "\", "\\"), "'", "\'")
+  End Function
 
   ''' <summary>
   ''' Filters again on every keystroke, with the same query rule as the refresh button.
@@ -19,7 +26,7 @@ Public Class prozesse
     If suchen.Text = "" Then
       prozesse_anzeigen_01(" ")
     Else
-      prozesse_anzeigen_01(" WHERE name like '%" & Replace(Replace(suchen.Text, "\", "\\"), "'", "\'") & "%'")
+      prozesse_anzeigen_01(" WHERE name like '%" & suchtext() & "%'")
     End If
 
   End Sub
@@ -118,7 +125,7 @@ Public Class prozesse
     If suchen.Text = "" Then
       prozesse_anzeigen_01(" ")
     Else
-      prozesse_anzeigen_01(" WHERE name like '%" & Replace(Replace(suchen.Text, "\", "\\"), "'", "\'") & "%'")
+      prozesse_anzeigen_01(" WHERE name like '%" & suchtext() & "%'")
     End If
     Exit Sub
 

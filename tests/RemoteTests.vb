@@ -77,12 +77,8 @@ Public Class RemoteTests
                                                         f.Close()
                                                     End Try
                                                 End Sub)
-                        Antworten("Yes", "OK")
                         ' die Meldung zum Doppelklick in die leere Liste wird geschlossen, welche Schaltflächen sie auch hat
-                        Im_Fenster(Of Form)(Sub(m)
-                                                Meldungen.Add(CStr(m.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m)))
-                                                m.Close()
-                                            End Sub, "MessageBoxForm")
+                        Antworten("Yes", "OK", "")
                         myform.Button1.PerformClick()
                         Schritte_abwarten()
                         Assert.Equal(2, zeilen)
@@ -135,10 +131,9 @@ Public Class RemoteTests
                         Assert.Equal({"2025"}, Wmi_werte("PC01", "select * from Win32_LocalTime", "Year"))
                         ' PC01 ist nicht mehr erreichbar, während das Fenster offen ist: das Setzen meldet den Fehler
                         Dim hosts As String = Environment.GetEnvironmentVariable("REMOTEINFO_HOSTS")
-                        Dim geladen As IDictionary = GetType(Form1).Assembly.GetType("RemoteInfo.Hosts").GetField("geladen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
                         Im_Fenster(Of Uhrzeit)(Sub(f)
                                                    Environment.SetEnvironmentVariable("REMOTEINFO_HOSTS", IO.Path.Combine(hosts, "fehlt"))
-                                                   geladen.Clear()
+                                                   Hosts_vergessen()
                                                    Try
                                                        f.Button1.PerformClick()
                                                    Finally

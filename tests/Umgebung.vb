@@ -58,7 +58,7 @@ Module Umgebung
             End Using
         End Using
         ' Die Test-Hosts werden neu gelesen, Änderungen eines früheren Tests gelten nicht mehr.
-        CType(GetType(Form1).Assembly.GetType("RemoteInfo.Hosts").GetField("geladen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IDictionary).Clear()
+        Hosts_vergessen()
         Meldungen.Clear()
         Formulare_schließen()
         ' Die DataViews des Moduls sind wie beim Start neu: die Tabellen geschlossener Fenster hören nicht mehr mit.
@@ -110,7 +110,7 @@ Module Umgebung
     End Sub
 
     ''' <summary>
-    ''' Beantwortet die nächsten Meldungsfenster der Reihe nach mit den Schaltflächen xknöpfe ("Yes", "No", "OK");
+    ''' Beantwortet die nächsten Meldungsfenster der Reihe nach mit den Schaltflächen xknöpfe ("Yes", "No", "OK"; "" schließt es);
     ''' der Text jeder Meldung kommt in Meldungen.
     ''' </summary>
     Sub Antworten(ByVal ParamArray xknöpfe() As String)
@@ -118,9 +118,16 @@ Module Umgebung
             Dim knopf As String = k
             Im_Fenster(Of Form)(Sub(f)
                                     Meldungen.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                    f.Controls.OfType(Of Button).First(Function(b) b.Text = knopf).PerformClick()
+                                    If knopf = "" Then f.Close() Else f.Controls.OfType(Of Button).First(Function(b) b.Text = knopf).PerformClick()
                                 End Sub, "MessageBoxForm")
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Die Stand-ins lesen die Host-Dateien beim nächsten Zugriff neu (aus dem Ordner in REMOTEINFO_HOSTS).
+    ''' </summary>
+    Sub Hosts_vergessen()
+        CType(GetType(Form1).Assembly.GetType("RemoteInfo.Hosts").GetField("geladen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), IDictionary).Clear()
     End Sub
 
     ''' <summary>
