@@ -345,41 +345,41 @@ Module db
             End If
 
 
-            Dim vsql As String = "Bemerkung"
+            Dim vfeld As String = "Bemerkung"
 
             vcontrol = GetControlFromName("Bemerkung")
-            If Not IsDBNull(dv_computer(0)(vsql)) Then
-                vcontrol.Text = dv_computer(0)(vsql)
+            If Not IsDBNull(dv_computer(0)(vfeld)) Then
+                vcontrol.Text = dv_computer(0)(vfeld)
             Else
                 vcontrol.Text = ""
             End If
-            vsql = "Office_Word"
+            vfeld = "Office_Word"
             vcontrol = GetControlFromName("Office_1")
-            If Not IsDBNull(dv_computer(0)(vsql)) Then
-                vcontrol.Text = dv_computer(0)(vsql)
+            If Not IsDBNull(dv_computer(0)(vfeld)) Then
+                vcontrol.Text = dv_computer(0)(vfeld)
             Else
                 vcontrol.Text = ""
             End If
 
-            vsql = "Office_Excel"
+            vfeld = "Office_Excel"
             vcontrol = GetControlFromName("Office_2")
-            If Not IsDBNull(dv_computer(0)(vsql)) Then
-                vcontrol.Text = dv_computer(0)(vsql)
+            If Not IsDBNull(dv_computer(0)(vfeld)) Then
+                vcontrol.Text = dv_computer(0)(vfeld)
             Else
                 vcontrol.Text = ""
             End If
 
-            vsql = "Office_Access"
+            vfeld = "Office_Access"
             vcontrol = GetControlFromName("Office_3")
-            If Not IsDBNull(dv_computer(0)(vsql)) Then
-                vcontrol.Text = dv_computer(0)(vsql)
+            If Not IsDBNull(dv_computer(0)(vfeld)) Then
+                vcontrol.Text = dv_computer(0)(vfeld)
             Else
                 vcontrol.Text = ""
             End If
-            vsql = "Office_Outlook"
+            vfeld = "Office_Outlook"
             vcontrol = GetControlFromName("Office_4")
-            If Not IsDBNull(dv_computer(0)(vsql)) Then
-                vcontrol.Text = dv_computer(0)(vsql)
+            If Not IsDBNull(dv_computer(0)(vfeld)) Then
+                vcontrol.Text = dv_computer(0)(vfeld)
             Else
                 vcontrol.Text = ""
             End If
@@ -774,8 +774,8 @@ Module db
 
         Dim tempdt As New DataTable
         Dim dv As New DataView
-        Dim vprimär_spalte As String
-        Dim temptabelle As String
+        Dim vtabelle As String
+        Dim tempsql As String
         Dim vfehler As String = ""
         '---------------- Datenbank -------------------------------------------------------------------------
         'computer_drives
@@ -790,9 +790,9 @@ Module db
         db_update_from_datatable(dt_tmp_computer_netz, "computer_netz", xpc, True)
         'computer_sw
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Software) ...", "", False)
-        vprimär_spalte = "Computer_sw"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_sw"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_sw.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "Beschreibung"
@@ -836,9 +836,9 @@ Module db
         db_update_from_datatable(dt_tmp_computer_sw, "computer_sw", xpc, True)
         'computer_drucker
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Drucker) ...", "", False)
-        vprimär_spalte = "Computer_drucker"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_drucker"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_drucker.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "name"
@@ -886,9 +886,9 @@ Module db
 
         'computer_laufwerke
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Laufwerke) ...", "", False)
-        vprimär_spalte = "Computer_laufwerke"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_laufwerke"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_laufwerke.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "DeviceID"
@@ -943,9 +943,9 @@ Module db
 
         'computer_services
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Services) ...", "", False)
-        vprimär_spalte = "Computer_services"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_services"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_services.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "DisplayName"
@@ -978,9 +978,9 @@ Module db
 
         'computer_pnp
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (PNP) ...", "", False)
-        vprimär_spalte = "Computer_pnp"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_pnp"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_pnp.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "name"
@@ -1025,9 +1025,9 @@ Module db
         db_update_from_datatable(dt_tmp_computer_outlook, "computer_outlook", xpc, True)
         'computer_autostart
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Autostart) ...", "", False)
-        vprimär_spalte = "Computer_Autostart"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_Autostart"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_autostart.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "caption"
@@ -1077,9 +1077,9 @@ Module db
         '  computer_admins
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Admins) ...", "", False)
 
-        vprimär_spalte = "Computer_admins"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_admins"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_admins.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "name"
@@ -1111,9 +1111,9 @@ Module db
         '  computer_RD_Users
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (RD Users) ...", "", False)
 
-        vprimär_spalte = "Computer_RD_Users"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_RD_Users"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_RD_Users.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "name"
@@ -1147,9 +1147,9 @@ Module db
         '  computer_patches
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Patches) ...", "", False)
 
-        vprimär_spalte = "Computer_patches"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_patches"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_patches.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "name"
@@ -1188,9 +1188,9 @@ Module db
         db_update_from_datatable(dt_tmp_computer_patches, "computer_patches", xpc, True)
         '  computer_profiles
         status_anzeigen(50, f_status.Label1.Text, "in Datenbank schreiben (Profiles) ...", "", False)
-        vprimär_spalte = "Computer_profiles"
-        temptabelle = "SELECT * FROM " & vprimär_spalte & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
-        tempdt = h_db_dt(vfehler, temptabelle, True)
+        vtabelle = "Computer_profiles"
+        tempsql = "SELECT * FROM " & vtabelle & " WHERE Computer = '" & sql_maskieren(xpc) & "'"
+        tempdt = h_db_dt(vfehler, tempsql, True)
         For i As Integer = 0 To dt_tmp_computer_profiles.Rows.Count - 1
             Dim vfilter As String = ""
             Dim vfield As String = "SID"
@@ -1246,15 +1246,15 @@ Module db
     Public Function tabellen_domain_einlesen() As Boolean
         tabellen_domain_einlesen = False
         Dim mysql As String
-        Dim vprimärschlüssel As String = ""
+        Dim vfehler As String = ""
         h_db_open()
         Dim xtablename As String = "domain_user"
         status_anzeigen(50, "Tabellen aus Datenbank ermitteln ...", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM domain_user ORDER BY username"
-        dt_domain_user = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_domain_user = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle 'domain_user' (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle 'domain_user' (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Function
@@ -1263,10 +1263,10 @@ Module db
         xtablename = "domain_computer"
         status_anzeigen(50, "Tabellen aus Datenbank ermitteln ...", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & " ORDER BY computername"
-        dt_domain_computer = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_domain_computer = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Function
@@ -1274,10 +1274,10 @@ Module db
         xtablename = "domain_domainadmins"
         status_anzeigen(50, "Tabellen aus Datenbank ermitteln ...", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & " ORDER BY username"
-        dt_domain_domainadmins = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_domain_domainadmins = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Function
@@ -1285,10 +1285,10 @@ Module db
         xtablename = "domain_groups"
         status_anzeigen(50, "Tabellen aus Datenbank ermitteln ...", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & " ORDER BY groupname"
-        dt_domain_groups = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_domain_groups = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Function
@@ -1299,7 +1299,7 @@ Module db
     End Function
     Public Sub tabellen_einlesen(ByVal xpc As String)
         Dim mysql As String
-        Dim vprimärschlüssel As String = ""
+        Dim vfehler As String = ""
         Dim vwhere_pc As String
         Select Case xpc
             Case "*"
@@ -1316,10 +1316,10 @@ Module db
         If xpc = "*" Then dt_computer.Clear()
         status_anzeigen(50, "Tabellen aus Datenbank ermitteln ...", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & "  ORDER BY computer"
-        dt_tmp_computer = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1328,10 +1328,10 @@ Module db
         xtablename = "Computer_SW"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_sw = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_sw = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1339,10 +1339,10 @@ Module db
         xtablename = "Computer_Admins"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_admins = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_admins = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1351,10 +1351,10 @@ Module db
         xtablename = "Computer_Autostart"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_autostart = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_autostart = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1364,10 +1364,10 @@ Module db
         xtablename = "Computer_Drives"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_drives = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_drives = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1376,10 +1376,10 @@ Module db
         xtablename = "Computer_Drucker"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_drucker = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_drucker = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1388,10 +1388,10 @@ Module db
         xtablename = "Computer_Laufwerke"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_laufwerke = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_laufwerke = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1400,10 +1400,10 @@ Module db
         xtablename = "Computer_disks"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer, disk_index"
-        dt_tmp_computer_disks = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_disks = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1412,10 +1412,10 @@ Module db
         xtablename = "Computer_partitions"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer, disk_index, partition_index"
-        dt_tmp_computer_partitions = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_partitions = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1423,11 +1423,11 @@ Module db
         xtablename = "Computer_Netz"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_netz = h_db_dt(vprimärschlüssel, mysql, True)
+        dt_tmp_computer_netz = h_db_dt(vfehler, mysql, True)
 
-        If vprimärschlüssel <> "" Then
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1435,10 +1435,10 @@ Module db
         xtablename = "Computer_Patches"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_patches = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_patches = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1446,10 +1446,10 @@ Module db
         xtablename = "Computer_Services"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_services = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_services = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1458,10 +1458,10 @@ Module db
         xtablename = "Computer_pnp"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_pnp = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_pnp = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1470,10 +1470,10 @@ Module db
         xtablename = "Computer_Shares"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_shares = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_shares = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1482,10 +1482,10 @@ Module db
         xtablename = "Computer_User"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_user = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_user = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1494,10 +1494,10 @@ Module db
         xtablename = "Computer_Username"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_username = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_username = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1505,10 +1505,10 @@ Module db
         xtablename = "Computer_outlook"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_outlook = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_outlook = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1517,10 +1517,10 @@ Module db
         xtablename = "Computer_profiles"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_profiles = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_profiles = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1529,10 +1529,10 @@ Module db
         xtablename = "Computer_RD_Users"
         status_anzeigen(50, "*", "Tab. " & xtablename, "", False)
         mysql = "SELECT * FROM " & xtablename & vwhere_pc & " ORDER BY computer"
-        dt_tmp_computer_RD_Users = h_db_dt(vprimärschlüssel, mysql, True)
-        If vprimärschlüssel <> "" Then
+        dt_tmp_computer_RD_Users = h_db_dt(vfehler, mysql, True)
+        If vfehler <> "" Then
             h_db_close()
-            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vprimärschlüssel, MsgBoxStyle.Critical, "")
+            MsgBox("Fehler beim Laden der Tabelle '" & xtablename & " (" & mysql & "): " & vfehler, MsgBoxStyle.Critical, "")
             Application.Exit()
             Application.DoEvents()
             Exit Sub
@@ -1568,7 +1568,7 @@ Module db
     Public Sub db_update_from_datatable(ByVal dt As DataTable, ByVal xtabelle As String, ByVal xpc As String, ByVal xopen As Boolean)
         Dim i As Integer
         Dim j As Integer
-        Dim vsql As String = ""
+        Dim vfehler As String = ""
         Dim vinsert_feld As String
         Dim vinsert_wert As String
         Dim vinsertcommand As String
@@ -1610,9 +1610,9 @@ Module db
             vinsert_wert = Left(vinsert_wert, Len(vinsert_wert) - 1)
             vinsertcommand = "Insert INTO " & xtabelle & " (" & vinsert_feld & ") values (" & vinsert_wert & ")"
 
-            h_db_execute_sql(vsql, vinsertcommand, xopen)
-            If vsql <> "" Then
-                status_anzeigen(60, "*", "*", vsql & " (" & vinsertcommand & ")", False)
+            h_db_execute_sql(vfehler, vinsertcommand, xopen)
+            If vfehler <> "" Then
+                status_anzeigen(60, "*", "*", vfehler & " (" & vinsertcommand & ")", False)
             End If
         Next
 
@@ -1623,7 +1623,7 @@ Module db
         Dim xfield As String
 
         Dim i As Integer
-        Dim vsql As String = ""
+        Dim vfehler As String = ""
         Dim vinsert_wert As String
         Dim vupdateCommand As String
         Dim dv As New DataView
@@ -1666,9 +1666,9 @@ Module db
         vinsert_wert = Left(vinsert_wert, Len(vinsert_wert) - 1)
         vupdateCommand = "Update " & xtabelle & " set " & vinsert_wert & " where " & xfilter
 
-        h_db_execute_sql(vsql, vupdateCommand, False)
-        If vsql <> "" Then
-            status_anzeigen(60, "*", "*", vsql & " (" & vupdateCommand & ")", False)
+        h_db_execute_sql(vfehler, vupdateCommand, False)
+        If vfehler <> "" Then
+            status_anzeigen(60, "*", "*", vfehler & " (" & vupdateCommand & ")", False)
             Class_h_log.write_log(vlog_eventlog, vlog_file, vlog_table, True, "DB_Update", vupdateCommand, Err.Description)
         End If
 
