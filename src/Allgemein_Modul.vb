@@ -16,27 +16,27 @@ Partial Module Allgemein
 		myform.Cursor = Cursors.WaitCursor
 		Application.DoEvents()
 
-		Dim y = get_computer()
+		Dim xpc = get_computer()
 		' A single space, not an empty string, means no computer; exit before the form is changed.
-		If y = " " Then myform.Cursor = Cursors.Default : Exit Sub
-		myformP.Text = "Prozesse auf Computer '" & y & "'"
+		If xpc = " " Then myform.Cursor = Cursors.Default : Exit Sub
+		myformP.Text = "Prozesse auf Computer '" & xpc & "'"
 
 		Dim winmgmt_username = "", winmgmt_password = ""
 		If Len(myform.user.Text) > 0 Then
 			winmgmt_username = myform.user.Text
 			If Len(myform.user.Text) > 0 Then winmgmt_password = myform.pwd.Text
 		End If
-		If wmi_zugriff(y, winmgmt_username, winmgmt_password, "root\cimv2", False) = False Then
+		If wmi_zugriff(xpc, winmgmt_username, winmgmt_password, "root\cimv2", False) = False Then
 			myform.Cursor = Cursors.Default
 			Application.DoEvents()
 			Exit Sub
 		End If
 
-		Dim service As Object, objPC As Object, objDatei As Object
-		service = WMIService.ExecQuery("select * from Win32_Process " & xsqlwhere)
+		Dim objProzesse As Object, objProzess As Object, objDatei As Object
+		objProzesse = WMIService.ExecQuery("select * from Win32_Process " & xsqlwhere)
 
 		Dim anzahl As Object
-		anzahl = service.count
+		anzahl = objProzesse.count
 
 		Dim DT As DataTable = New DataTable
 		DT.Columns.Add(New DataColumn("ID", GetType(String)))
@@ -51,43 +51,43 @@ Partial Module Allgemein
 		Dim dr As DataRow
 		Dim i As Object, TMP As Object, x As Object, z As Object
 
-		For Each objPC In service
+		For Each objProzess In objProzesse
 			dr = DT.NewRow
 
 			z = 0
-			If IsDBNull(objPC.ProcessId) Then
+			If IsDBNull(objProzess.ProcessId) Then
 				dr.Item(z) = " "
 			Else
-				dr.Item(z) = objPC.ProcessId
+				dr.Item(z) = objProzess.ProcessId
 			End If
 			z = z + 1
 
-			If IsDBNull(objPC.ParentProcessId) Then
+			If IsDBNull(objProzess.ParentProcessId) Then
 				dr.Item(z) = " "
 			Else
-				dr.Item(z) = objPC.ParentProcessId
+				dr.Item(z) = objProzess.ParentProcessId
 			End If
 			z = z + 1
 
-			If IsDBNull(objPC.name) Then
+			If IsDBNull(objProzess.name) Then
 				dr.Item(z) = " "
 			Else
-				dr.Item(z) = objPC.name
+				dr.Item(z) = objProzess.name
 			End If
 			z = z + 1
 
 			' When the path is null, z is advanced inside this branch so path and maker both get a
-			' blank. The shared increment at 105 then lands on the start time in either branch.
-			Dim outParams As String, t As Object
-			Dim meinPfad As String
-			If IsDBNull(objPC.ExecutablePath) Then
+			' blank. The shared increment after the branch then lands on the start time in either branch.
+			Dim xergebnis As String, t As Object
+			Dim xbesitzer As String
+			If IsDBNull(objProzess.ExecutablePath) Then
 				dr.Item(z) = " "
 				z = z + 1
 				dr.Item(z) = " "
 			Else
 				Dim version As String
 				version = " "
-				TMP = objPC.ExecutablePath
+				TMP = objProzess.ExecutablePath
 				dr.Item(z) = TMP
 				x = ""
 				' WQL string literals treat a backslash as an escape, so every backslash is
@@ -104,35 +104,35 @@ Partial Module Allgemein
 				dr.Item(z) = version
 			End If
 			z = z + 1
-			If IsDBNull(objPC.Creationdate) Then
+			If IsDBNull(objProzess.Creationdate) Then
 				dr.Item(z) = " "
 			Else
 				i = ""
 				' WMI dates start yyyymmddHHMM; characters 7-8 (day), 5-6 (month), 1-4 (year),
 				' 9-10 and 11-12 (hour, minute) give dd.mm.yyyy hh:mm. Seconds and the time zone
 				' offset are dropped.
-				i = i & Mid(objPC.Creationdate, 7, 2) & "."
-				i = i & Mid(objPC.Creationdate, 5, 2) & "."
-				i = i & Mid(objPC.Creationdate, 1, 4) & " "
-				i = i & Mid(objPC.Creationdate, 9, 2) & ":"
-				i = i & Mid(objPC.Creationdate, 11, 2)
+				i = i & Mid(objProzess.Creationdate, 7, 2) & "."
+				i = i & Mid(objProzess.Creationdate, 5, 2) & "."
+				i = i & Mid(objProzess.Creationdate, 1, 4) & " "
+				i = i & Mid(objProzess.Creationdate, 9, 2) & ":"
+				i = i & Mid(objProzess.Creationdate, 11, 2)
 				dr.Item(z) = i
 			End If
 			z = z + 1
-			meinPfad = ""
-			' GetOwner returns 0 on success and fills meinPfad with the user name only, since no
+			xbesitzer = ""
+			' GetOwner returns 0 on success and fills xbesitzer with the user name only, since no
 			' domain argument is passed. Any other result leaves the column blank.
-			outParams = objPC.GetOwner(meinPfad)
-			If outParams <> 0 Then
+			xergebnis = objProzess.GetOwner(xbesitzer)
+			If xergebnis <> 0 Then
 				dr.Item(z) = " "
 			Else
-				dr.Item(z) = meinPfad
+				dr.Item(z) = xbesitzer
 			End If
 			z = z + 1
-			If IsDBNull(objPC.PageFileUsage) Then
+			If IsDBNull(objProzess.PageFileUsage) Then
 				dr.Item(z) = " "
 			Else
-				dr.Item(z) = objPC.PageFileUsage
+				dr.Item(z) = objProzess.PageFileUsage
 			End If
 			DT.Rows.Add(dr)
 

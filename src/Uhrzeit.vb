@@ -8,15 +8,15 @@ Public Class Uhrzeit
 
         Const cstrTitle As String = "Uhrzeit ändern"
         Dim strDate As String, a_datestring() As String
-        Dim s As Object
+        Dim strComputer As Object
         Dim a_timestring() As String
         Dim j As Integer
         ' No is the default button, so pressing Enter does not change the time.
         If MsgBox("Soll die Uhrzeit wirklich geändert werden?", vbYesNo + vbQuestion + vbDefaultButton2, cstrTitle) = vbNo Then
             Exit Sub
         End If
-        s = get_computer()
-        If s = " " Then
+        strComputer = get_computer()
+        If strComputer = " " Then
             Exit Sub
         End If
         If Len(myform.user.Text) > 0 Then
@@ -136,7 +136,7 @@ Public Class Uhrzeit
         On Error Resume Next
         ' The Systemtime privilege in the moniker is needed, or SetDateTime on the remote computer
         ' is refused.
-        wmiService = GetObject("winmgmts:{(Systemtime)}!\\" & s & "\root\cimv2")
+        wmiService = GetObject("winmgmts:{(Systemtime)}!\\" & strComputer & "\root\cimv2")
         ' SetDateTime is called on every Win32_OperatingSystem instance returned; a return code
         ' other than 0 is the computer's refusal. Without a connection Err keeps its cause.
         If Err.Number = 0 Then

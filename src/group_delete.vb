@@ -6,7 +6,7 @@ Public Class group_delete
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim wsh_group As Object
         Dim sql As String
-        Dim sa_admin As String = ""
+        Dim strCaption As String = ""
         If Len(Me.Tag) = 0 Then
             MsgBox("Die Gruppe konnte nicht ermitellt werden (interner Fehler)", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "User entfernen")
             Exit Sub
@@ -14,9 +14,9 @@ Public Class group_delete
         Dim strGroup As String = Me.Tag
         Select Case LCase(strGroup)
             Case "administratoren"
-                sa_admin = "Administrator hinzufügen"
+                strCaption = "Administrator hinzufügen"
             Case "remotedesktopbenutzer"
-                sa_admin = "Remotedesktopbenutzer hinzufügen"
+                strCaption = "Remotedesktopbenutzer hinzufügen"
             Case Else
                 MsgBox("Die Gruppe konnte nicht ermitellt werden (interner Fehler)", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "User entfernen")
                 Try
@@ -27,13 +27,13 @@ Public Class group_delete
                 Exit Sub
         End Select
         If Me.User_cbo.SelectedIndex = -1 Then
-            MsgBox("Es wurde kein Benutzername gewählt.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+            MsgBox("Es wurde kein Benutzername gewählt.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
             Exit Sub
         End If
         Dim strUsername As String = Me.User_cbo.SelectedValue
         If LCase(strGroup) = "administratoren" Then
             If strUsername = "Administrator" Then
-                MsgBox("Der Benutzer 'Administrator' kann nicht entfernt werden.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+                MsgBox("Der Benutzer 'Administrator' kann nicht entfernt werden.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
                 Exit Sub
             End If
         End If
@@ -56,7 +56,7 @@ Public Class group_delete
                         wsh_group = GetObject("WinNT://" & strComputer & "/Administrators,group")
                     Catch ex2 As Exception
                         Me.Cursor = Cursors.Default
-                        MsgBox("Auf die Gruppe '" & strGroup & "' des PCs '" & strComputer & "' kann nicht zugegriffen werden.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+                        MsgBox("Auf die Gruppe '" & strGroup & "' des PCs '" & strComputer & "' kann nicht zugegriffen werden.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
                         Exit Sub
                     End Try
                 End Try
@@ -68,7 +68,7 @@ Public Class group_delete
                         wsh_group = GetObject("WinNT://" & strComputer & "/Remote Desktop Users,group")
                     Catch ex2 As Exception
                         Me.Cursor = Cursors.Default
-                        MsgBox("Auf die Gruppe '" & strGroup & "' des PCs '" & strComputer & "' kann nicht zugegriffen werden.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+                        MsgBox("Auf die Gruppe '" & strGroup & "' des PCs '" & strComputer & "' kann nicht zugegriffen werden.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
                         Exit Sub
                     End Try
                 End Try
@@ -83,42 +83,42 @@ Public Class group_delete
         ' ADsPath (WinNT://domain or computer/name) names it for the removal.
         Dim strUser_pfad As String = ""
         If InStr(strUsername, "\") > 0 Then strUsername_pure = Mid(strUsername, InStr(strUsername, "\") + 1)
-        For Each wsh_meb_iter In wsh_group.Members()
-            If LCase(strUsername_pure) = LCase(wsh_meb_iter.Name) Then
+        For Each wsh_member In wsh_group.Members()
+            If LCase(strUsername_pure) = LCase(wsh_member.Name) Then
                 strUser_ex = True
-                strUser_pfad = wsh_meb_iter.ADsPath
+                strUser_pfad = wsh_member.ADsPath
             End If
         Next
         If strUser_ex = False Then
             Me.Cursor = Cursors.Default
-            MsgBox("'" & strUsername_pure & "' ist kein Mitglied der Gruppe '" & strGroup & "'.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+            MsgBox("'" & strUsername_pure & "' ist kein Mitglied der Gruppe '" & strGroup & "'.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
             Exit Sub
         Else
             Try
                 wsh_group.Remove(strUser_pfad)
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
-                MsgBox("Beim Entfernen des Benutzers '" & strUsername & "' ist ein Fehler aufgetreten (" & Err.Description & ").", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+                MsgBox("Beim Entfernen des Benutzers '" & strUsername & "' ist ein Fehler aufgetreten (" & Err.Description & ").", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
                 Exit Sub
             End Try
         End If
         ' The remote group has already changed at this point. A failure in the table or database
         ' steps below does not undo it.
         Me.Cursor = Cursors.Default
-        MsgBox("Der Benutzer '" & strUsername & "' wurde beim Computer '" & strComputer & "' aus der Gruppe '" & strGroup & "' entfernt.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, sa_admin)
+        MsgBox("Der Benutzer '" & strUsername & "' wurde beim Computer '" & strComputer & "' aus der Gruppe '" & strGroup & "' entfernt.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, strCaption)
         ' Quotes are doubled because both the RowFilter and the SQL embed these values as
         ' literals.
         Dim sqlUser As String = Replace(strUsername, "'", "''")
         Dim sqlComputer As String = Replace(strComputer, "'", "''")
-        Dim dv_AddGrp As New DataView
+        Dim dv_DelGrp As New DataView
         Select Case LCase(strGroup)
             Case "administratoren"
-                dv_AddGrp.Table = dt_computer_admins
-                dv_AddGrp.RowFilter = "name='" & sqlUser & "' AND computer = '" & sqlComputer & "'"
+                dv_DelGrp.Table = dt_computer_admins
+                dv_DelGrp.RowFilter = "name='" & sqlUser & "' AND computer = '" & sqlComputer & "'"
                 ' A row is deleted only when exactly one matches. With zero or duplicate matches
                 ' the table stays as it was.
-                If dv_AddGrp.Count = 1 Then
-                    dv_AddGrp.Item(0).Delete()
+                If dv_DelGrp.Count = 1 Then
+                    dv_DelGrp.Item(0).Delete()
                 End If
 
                 ' Commits the deletion so the row leaves the table instead of staying marked
@@ -137,10 +137,10 @@ Public Class group_delete
                 ' prefix.
                 sql = "Delete * from computer_admins where computer='" & sqlComputer & "' AND name = '" & sqlUser & "'"
             Case "remotedesktopbenutzer"
-                dv_AddGrp.Table = dt_computer_RD_Users
-                dv_AddGrp.RowFilter = "name='" & sqlUser & "' AND computer = '" & sqlComputer & "'"
-                If dv_AddGrp.Count = 1 Then
-                    dv_AddGrp.Item(0).Delete()
+                dv_DelGrp.Table = dt_computer_RD_Users
+                dv_DelGrp.RowFilter = "name='" & sqlUser & "' AND computer = '" & sqlComputer & "'"
+                If dv_DelGrp.Count = 1 Then
+                    dv_DelGrp.Item(0).Delete()
                 End If
 
                 dt_computer_RD_Users.AcceptChanges()
@@ -159,7 +159,7 @@ Public Class group_delete
         ' An empty errS means success. A database error is only reported, and the dialog closes
         ' either way.
         h_db.h_db_execute_sql(errS, sql, False)
-        If errS <> "" Then MsgBox("Beim Aktualisieren der Datenbank ist ein Fehler aufgetreten (" & errS & ").", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, sa_admin)
+        If errS <> "" Then MsgBox("Beim Aktualisieren der Datenbank ist ein Fehler aufgetreten (" & errS & ").", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, strCaption)
         Me.Close()
 
     End Sub

@@ -34,15 +34,15 @@ Public Class prozesse
   Private Sub prozessliste_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles prozessliste.DoubleClick
     ' From here on, a failing line (no row to read, a failing WMI query or call) ends with a message.
     On Error GoTo fehler
-    Dim hco As Object, rc As Object, id As Integer, prozessname As String
+    Dim xpc As Object, rc As Object, id As Integer, prozessname As String
     rc = prozessliste.CurrentCell
     ' Column 0 must hold the process ID and column 2 the name.
     id = prozessliste.Item(rc.RowNumber, 0)
     prozessname = prozessliste.Item(rc.RowNumber, 2)
-    hco = get_computer()
+    xpc = get_computer()
     Dim meld As Object
     'Sicherheitsabfrage
-    meld = MsgBox("Prozess '" & prozessname & "' (ID: " & id & ") auf Computer '" & hco & "' beenden?", vbQuestion Or vbYesNo Or vbDefaultButton2, "Prozess beenden")
+    meld = MsgBox("Prozess '" & prozessname & "' (ID: " & id & ") auf Computer '" & xpc & "' beenden?", vbQuestion Or vbYesNo Or vbDefaultButton2, "Prozess beenden")
     ' No is the default button, so pressing Enter cancels.
     If meld = vbNo Then Exit Sub
     '/Sicherheitsabfrage
@@ -72,7 +72,7 @@ Public Class prozesse
     errReturn = 0
     strInfo = ""
 
-    If wmi_zugriff(hco, benutzer, passwort, "root\cimv2", False) = False Then Exit Sub
+    If wmi_zugriff(xpc, benutzer, passwort, "root\cimv2", False) = False Then Exit Sub
 
     colProcess = WMIService.ExecQuery( _
         "select * from Win32_Process where processid =" & id)
