@@ -345,8 +345,7 @@ Partial Module Allgemein
         ' supplies the text.
         f.Show()
         Application.DoEvents()
-        Dim anzeige = myform.Net.Item(currentcell.RowNumber, 1)
-        f.Label1.Text = anzeige
+        f.Label1.Text = myform.Net.Item(currentcell.RowNumber, 1)
     End Sub
 
 

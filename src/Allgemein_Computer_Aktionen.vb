@@ -28,7 +28,6 @@ Partial Module Allgemein
             End If
         End If
 
-        Dim txt As String = ""
         Dim txt2 As String = ""
         Dim wcomputer As String = get_computer()
 
@@ -38,7 +37,7 @@ Partial Module Allgemein
         Cursor.Current = Cursors.WaitCursor
 
         If wmi_zugriff(wcomputer, wuser, wpwd, "root\cimv2", True) = False Then
-            status_anzeigen(50, txt, "Angemeldete Benutzer ermitteln", "'" & wcomputer & "' ist via WMI nicht erreichbar!", False)
+            status_anzeigen(50, "", "Angemeldete Benutzer ermitteln", "'" & wcomputer & "' ist via WMI nicht erreichbar!", False)
             Exit Sub
         End If
 

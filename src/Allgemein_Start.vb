@@ -331,9 +331,9 @@ Partial Module Allgemein
 
       Dim textbox_vx1 As New TextBox
 
-      textbox_vx1.Location = New Point(CInt(abstand), CInt(l) + (l1 * 15))
+      textbox_vx1.Location = New Point(abstand, l + (l1 * 15))
       textbox_vx1.Name = "info_" & l1
-      textbox_vx1.Size = New System.Drawing.Size(CInt(max), 14)
+      textbox_vx1.Size = New System.Drawing.Size(max, 14)
       textbox_vx1.BackColor = Color.FromArgb(255, 255, 255)
       textbox_vx1.ReadOnly = True
       textbox_vx1.BorderStyle = BorderStyle.None
@@ -344,7 +344,7 @@ Partial Module Allgemein
       Select Case LCase(tbx_field)
         Case "username", "betriebsystem", "modell", "computername", "description"
 
-          textbox_vx1.Font = New Font(CStr("Verdana"), CSng(8), CType((FontStyle.Bold), FontStyle))
+          textbox_vx1.Font = New Font("Verdana", 8, FontStyle.Bold)
       End Select
 
       myform.Controls.Add(textbox_vx1)
@@ -355,7 +355,7 @@ Partial Module Allgemein
       Dim label_vx1 As New PictureBox
 
 
-      label_vx1.Location = New Point(CInt(l2), CInt(l) + (l1 * 15))
+      label_vx1.Location = New Point(l2, l + (l1 * 15))
       label_vx1.Name = "label_" & l1
       label_vx1.Size = New System.Drawing.Size(16, 16)
 
@@ -399,11 +399,11 @@ Partial Module Allgemein
       Dim label_vx As New Label
 
 
-      label_vx.Location = New Point(CInt(w), CInt(l) + (l1 * 15))
+      label_vx.Location = New Point(w, l + (l1 * 15))
       label_vx.Name = "label_" & l1
       label_vx.Size = New System.Drawing.Size(170, 14)
       label_vx.ForeColor = Color.FromArgb(255, 255, 255)
-      label_vx.Font = New Font("Verdana", CSng(8), CType((FontStyle.Regular), FontStyle))
+      label_vx.Font = New Font("Verdana", 8, FontStyle.Regular)
       label_vx.Text = h_remoteinfo.h_info_feld(l1, 1)
 
       label_vx.ForeColor = Color.Navy
@@ -412,7 +412,7 @@ Partial Module Allgemein
 
         Case "username", "betriebsystem", "modell", "computername", "description"
 
-          label_vx.Font = New Font("Verdana", CSng(8), CType((FontStyle.Bold), FontStyle))
+          label_vx.Font = New Font("Verdana", 8, FontStyle.Bold)
       End Select
 
 
@@ -428,9 +428,9 @@ Partial Module Allgemein
 
 
       ' Office rows continue after the info rows: Word at (1+22)*15+55 = 400, Outlook at 445.
-      textbox_vx1.Location = New Point(CInt(abstand), CInt(l) + ((l1 + v_anz_info_controls) * 15))
+      textbox_vx1.Location = New Point(abstand, l + ((l1 + v_anz_info_controls) * 15))
       textbox_vx1.Name = "Office_" & l1
-      textbox_vx1.Size = New System.Drawing.Size(CInt(max), 14)
+      textbox_vx1.Size = New System.Drawing.Size(max, 14)
       textbox_vx1.BackColor = Color.FromArgb(255, 255, 255)
       textbox_vx1.ReadOnly = True
       textbox_vx1.BorderStyle = BorderStyle.None
@@ -442,7 +442,7 @@ Partial Module Allgemein
       Dim label_vx1 As New Label
 
 
-      label_vx1.Location = New Point(CInt(w), CInt(l) + ((l1 + v_anz_info_controls) * 15))
+      label_vx1.Location = New Point(w, l + ((l1 + v_anz_info_controls) * 15))
       label_vx1.Name = "label_" & l1
 
 
@@ -452,7 +452,7 @@ Partial Module Allgemein
 
       label_vx1.ForeColor = Color.Navy
 
-      label_vx1.Font = New Font("Verdana", CSng(8), CType((FontStyle.Regular), FontStyle))
+      label_vx1.Font = New Font("Verdana", 8, FontStyle.Regular)
 
       label_vx1.Size = New System.Drawing.Size(100, 14)
 
@@ -476,7 +476,7 @@ Partial Module Allgemein
 
     ' The ping row sits one row above the first fixed row (40); "zuletzt eingelesen" follows at
     ' 55, just above info row 1 at 70.
-    textbox_zuletzt_erreicht_ping.Location = New Point(abstand, CInt(l) - 15)
+    textbox_zuletzt_erreicht_ping.Location = New Point(abstand, l - 15)
     textbox_zuletzt_erreicht_ping.Name = "zuletzt_erreicht_ping"
     textbox_zuletzt_erreicht_ping.Size = New Size(max, 14)
     textbox_zuletzt_erreicht_ping.BackColor = Color.FromArgb(255, 255, 255)
@@ -487,12 +487,12 @@ Partial Module Allgemein
 
     Dim label_zuletzt_erreicht_ping As New Label
 
-    label_zuletzt_erreicht_ping.Location = New Point(w, CInt(l) - 15)
+    label_zuletzt_erreicht_ping.Location = New Point(w, l - 15)
     label_zuletzt_erreicht_ping.Name = "zuletzt_erreicht_ping_text"
     label_zuletzt_erreicht_ping.Size = New Size(170, 14)
     label_zuletzt_erreicht_ping.ForeColor = Color.Navy
-    label_zuletzt_erreicht_ping.Font = New Font(CStr("Verdana"), CSng(8), CType((FontStyle.Regular), FontStyle))
-    label_zuletzt_erreicht_ping.Text = CStr("erreicht (ping)")
+    label_zuletzt_erreicht_ping.Font = New Font("Verdana", 8, FontStyle.Regular)
+    label_zuletzt_erreicht_ping.Text = "erreicht (ping)"
 
     myform.Controls.Add(label_zuletzt_erreicht_ping)
 
@@ -517,7 +517,7 @@ Partial Module Allgemein
     label_zuletzt_erreicht.Name = "zuletzt_erreicht_text"
     label_zuletzt_erreicht.Size = New Size(170, 14)
     label_zuletzt_erreicht.ForeColor = Color.Navy
-    label_zuletzt_erreicht.Text = CStr("zuletzt eingelesen")
+    label_zuletzt_erreicht.Text = "zuletzt eingelesen"
 
     myform.Controls.Add(label_zuletzt_erreicht)
 
@@ -582,7 +582,7 @@ Partial Module Allgemein
     tip_sp.SetToolTip(myform.psexec_clipboard_btn, "PsExec (Sysinternals), Befehl in Zwischenablage kopieren")
 
 
-    status_anzeigen(100, "Datenbank einlesen ...", "", "", "false")
+    status_anzeigen(100, "Datenbank einlesen ...", "", "", False)
 
     Dim var_msg As String
     Dim tmp_sql_string As String

@@ -401,7 +401,6 @@ Partial Module Allgemein
             .TableStyles(0).GridColumnStyles(1).Width = 200
             .TableStyles(0).GridLineColor = System.Drawing.Color.LightBlue
         End With
-        Dim x = ds_table1.Columns.Count
     End Sub
 
     '===========================================================================================
@@ -550,8 +549,7 @@ Partial Module Allgemein
         ' Copy gives dt_computer_username its own schema and rows, separate from the temporary
         ' table.
         dt_computer_username = dt_tmp_computer_username.Copy
-        Dim tx As System.Windows.Forms.Control = GetControlFromName("info_9")
-        tx.Text = ""
+        GetControlFromName("info_9").Text = ""
 
     End Sub
 

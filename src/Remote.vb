@@ -113,7 +113,7 @@ Partial Module Allgemein
             Case 2 : reg.GetExpandedStringValue(HKEY_LOCAL_MACHINE, xpfad, xname, w)
             Case 4 : reg.GetDWORDValue(HKEY_LOCAL_MACHINE, xpfad, xname, w)
             Case 7 : reg.GetMultiStringValue(HKEY_LOCAL_MACHINE, xpfad, xname, w)
-                If w IsNot Nothing AndAlso Not IsDBNull(w) Then w = String.Join("; ", CType(w, Object()).Cast(Of Object).Select(Function(x) CStr(x)))
+                If w IsNot Nothing AndAlso Not IsDBNull(w) Then w = String.Join("; ", CType(w, Object()).Select(Function(x) CStr(x)))
             Case 11 : reg.GetQWORDValue(HKEY_LOCAL_MACHINE, xpfad, xname, w)
             Case Else : w = "(binär)"
         End Select

@@ -81,7 +81,7 @@ Module statusmail
 
             ' Here xwhere is only a comparison fragment that follows a column name. For example,
             ' "datum_angelegt" & xwhere gives "datum_angelegt  >= <date literal>". It is replaced
-            ' at 321 by a full WHERE clause, so the domain queries must stay above that line.
+            ' under 'Auswertung Computer' by a full WHERE clause, so the domain queries must stay above that.
             xwhere = "  >= " & h_sql_datum(y, v_db_typ)
 
 
@@ -994,10 +994,8 @@ Module statusmail
         v_body = v_body & "<br><h1>Detected</h1>"
 
         ' Detected items use the same "since" time y as the domain section. If no domain is
-        ' configured, y still comes from the check at 49.
-        Dim d1 As DateTime = y
-
-        Detected_dt_fill(d1)
+        ' configured, y still comes from the check of letztes_Statusmail at the start.
+        Detected_dt_fill(y)
 
 
         'Autostart

@@ -50,8 +50,6 @@ Public Class class_Group
                         Dim obj_User As Object
                         Dim dsDomain As Object
 
-                        Dim domain As String = v_domain
-
                         Dim dtEntry As DataTable = New DataTable("User")
                         Dim dccName As DataColumn = New DataColumn("name")
                         dccName.DataType = System.Type.GetType("System.String")
@@ -60,7 +58,7 @@ Public Class class_Group
                         Try
                             ' If the domain cannot be bound, the dialog is closed before it is
                             ' ever shown.
-                            dsDomain = GetObject("WinNT://" & domain)
+                            dsDomain = GetObject("WinNT://" & v_domain)
                         Catch ex As Exception
                             MsgBox("Auf die Domain '" & v_domain & "# kann nicht zugegriffen werden.", MsgBoxStyle.Critical, xcaption)
                             f_group_add.Close()

@@ -15,7 +15,7 @@ Public Class domain_user_einlesen
         System.Windows.Forms.Application.DoEvents()
         ' The grids are bound only after this call returns, so each shows whatever its table then
         ' holds.
-        einlesen_domain(CStr(Domain.Text), False)
+        einlesen_domain(Domain.Text, False)
         domain_user.DataSource = dt_domain_user
         domain_computer.DataSource = dt_domain_computer
         domain_groups.DataSource = dt_domain_groups

@@ -171,7 +171,7 @@ Partial Module Allgemein
     Private Function reg_schlüssel(ByVal xreg As Object, ByVal xhive As Integer, ByVal xpfad As String) As String()
         Dim w As Object = Nothing
         If xreg.EnumKey(xhive, xpfad, w) <> 0 OrElse w Is Nothing OrElse IsDBNull(w) Then Return New String() {}
-        Return CType(w, Object()).Cast(Of Object).Select(Function(x) CStr(x)).ToArray
+        Return CType(w, Object()).Select(Function(x) CStr(x)).ToArray
     End Function
 
     Private Function wmi_datum(ByVal x As Object) As String
