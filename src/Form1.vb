@@ -3,8 +3,6 @@ Imports System.Security.Principal
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Wird vom Windows Form-Designer benötigt.
-
     Private vcombo_autofill As Boolean
 
     ''' <summary>

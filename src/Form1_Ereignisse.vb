@@ -46,8 +46,7 @@ Partial Public Class Form1
             Antwort = MsgBox("PC '" & computer & "' wirklich Herunterfahren?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "")
         End If
 
-        ' 7 is the "No" result of MsgBox.
-        If Antwort = 7 Then Exit Sub
+        If Antwort = MsgBoxResult.No Then Exit Sub
 
         'https://docs.microsoft.com/en-us/windows/desktop/Power/creating-a-clean-shut-down-scriptsamp
         Dim item As Object
@@ -120,7 +119,6 @@ Partial Public Class Form1
         If computer = " " Then Exit Sub
         On Error Resume Next
 
-        On Error Resume Next
         Dim wsh_object As Object = CreateObject("WScript.Shell")
         wsh_object.Run("mstsc -v:" & computer & " /F -console")
 
@@ -352,8 +350,8 @@ Partial Public Class Form1
         ' Under Mono the message box does not give the focus back to the clicked control (a click into the list
         ' goes to its inner item control), and the list then ignores the choice.
         If aktiv IsNot Nothing Then If TypeOf aktiv.Parent Is ListView Then aktiv.Parent.Focus() Else aktiv.Focus()
-        ' 7 is "No"; the comment is then not saved.
-        If antwort = 7 Then Exit Sub
+        ' No: the comment is then not saved.
+        If antwort = vbNo Then Exit Sub
 
         strbemerkung = Bemerkung.Text
 

@@ -22,7 +22,7 @@ Public Class class_h_db
     End Function
 
     ''' <summary>
-    ''' Liefert ein DataTable (wie h_db_dt); xerrdescription erhält die Fehlerbeschreibung.
+    ''' Liefert ein DataTable (wie h_db_dt); die Fehlerbeschreibung geht an xerrdescription (ByVal, kommt nicht zurück).
     ''' </summary>
     Public Shared Function db_to_dt(ByVal xsql As String, ByVal xopen As Boolean, ByVal xerrdescription As String) As DataTable
         Return h_db_dt(xerrdescription, xsql, xopen)

@@ -1543,7 +1543,6 @@ Module db
             dt_computer_sw = dt_tmp_computer_sw.Copy
             dt_computer_admins = dt_tmp_computer_admins.Copy
             dt_computer_autostart = dt_tmp_computer_autostart.Copy
-            dt_computer_sw = dt_tmp_computer_sw.Copy
             dt_computer_drives = dt_tmp_computer_drives.Copy
             dt_computer_drucker = dt_tmp_computer_drucker.Copy
             dt_computer_laufwerke = dt_tmp_computer_laufwerke.Copy
