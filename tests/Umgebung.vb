@@ -78,7 +78,7 @@ Module Umgebung
     End Function
 
     ''' <summary>
-    ''' Startet das Programm (Sub Main) mit einer neuen Datenbank beside the tests; xvorher läuft vor dem Start
+    ''' Startet das Programm (Sub Main) mit einer neuen Datenbank neben den Tests; xvorher läuft vor dem Start
     ''' auf der Datenbank, xaktion im laufenden Fenster, danach wird das Fenster geschlossen.
     ''' </summary>
     Sub Im_Programm(ByVal xaktion As Action, Optional ByVal xvorher As Action = Nothing)
